@@ -1,0 +1,6 @@
+''' <summary>
+''' Holds only the designer layout: one multiline text box.
+''' </summary>
+Public Class Form2
+
+End Class

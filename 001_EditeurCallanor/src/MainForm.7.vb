@@ -1,0 +1,336 @@
+Imports System.Drawing.Drawing2D
+Imports System.Drawing
+Imports System.Data.OleDb
+Imports Microsoft.DirectX.Direct3D
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Structure InfoReticule_def
+        Dim typeobjet As Integer    'type de fonction: 0=aucune fonction, 1=gère les solides, 2=gère les liaisons
+        Dim x_coord As Integer      'coordonnée d'écran utile, donnée par la souris de l'échantillonnage 2D à l'échantillonage 3D
+        Dim y_coord As Integer      'coordonnée d'écran utile, donnée par la souris de l'échantillonnage 2D à l'échantillonage 3D
+        Dim indexobjet As Integer   'pointeur vers l'objet (indice dans les listes 'Solides' ou 'Liaisons')
+        Dim indexpacc As Integer    'pointeur vers l'assemblage si le détail est affiché ou 'pacc(pointeur vers l'assemblage affiché), -1 sinon
+        Dim layer As Integer        'indique dans lequel calque se trouve l'objet; 1 ou 2
+    End Structure
+    Public Enum Plans ' plans d'affichage 2D
+        PlanXY = 0
+        PlanZY = 1
+        PlanXZ = 2
+    End Enum
+    Public Enum Modes
+        Inactif = 0
+        DeplaceSolide = 1
+        LiaisonSolide1 = 2
+        LiaisonSolide2 = 3
+        SupprimeSolide = 4
+        SupprimeLiaison = 5
+    End Enum
+
+    Private Structure Rect ' utile pour maximiser à tout l'écran
+        Dim Left As Long
+        Dim Top As Long
+        Dim Right As Long
+        Dim Bottom As Long
+    End Structure
+
+
+    'indique quel schéma 2D est affiché et quel mode est utilisé
+    Public Enum SchemaModes
+        Inactif = 0 ' affichage standard et pas d'intéraction utilisateur
+        RotationLiaison = 1
+        DéplacerLiaison = 2
+        SupprimeLiaison = 3
+        TracerSolide = 4
+        Pan = 5
+        PlaceLiaisonDébut = 100
+        PlaceLiaisonEncastrement = 101
+        PlaceLiaisonPivot = 102
+        PlaceLiaisonGlissière = 103
+        PlaceLiaisonHélicoïdale = 104
+        PlaceLiaisonPivotGlissant = 105
+        PlaceLiaisonRotuleADoigt = 106
+        PlaceLiaisonRotule = 107
+        PlaceLiaisonAppuiPlan = 108
+        PlaceLiaisonLinéaireRectiligne = 109
+        PlaceLiaisonLinéaireAnnulaire = 110
+        PlaceLiaisonPonctuelle = 111
+        PlaceLiaisonTPR = 112
+        PlaceLiaisonFin = 113
+    End Enum
+
+    ' Pour gérer le schéma en 3D
+    Public Enum v3D
+        unloaded = 0 ' la vue3d est à l'arret
+        requested = 1 ' la vue3d a été demandée, mais pas encore ouverte
+        active = 2 'la voie 3d est active
+        main_request_stop = 3 ' le thread main a exécuté la requete de stop du thread visuel3d
+    End Enum
+
+    'Procédure de calcul de l'échantillonage pour l'affichage du schéma 2D
+    Private Sub CalculeEchSchema2D()
+        Dim schema2DXmin As Double
+        Dim schema2DXmax As Double
+        Dim schema2DYmin As Double
+        Dim schema2DYmax As Double
+
+        Dim EchX, EchY As Single
+        ' Does nothing until FormLoaded is set, so the earlier factor and origin stay.
+        If FormLoaded = False Then Exit Sub
+        ' With no links, the factor is 1 and the origin is 0.
+        If nbliaisons = 0 Then
+            EchSchema2D = 1.0
+            OxSchema = 0
+            OySchema = 0
+            Exit Sub
+        End If
+
+        Dim Indexliaisons As Integer
+        Dim liaisoncourante As liaison
+        Dim Symbole2D As Symbole2D.symbol_def
+
+        For Indexliaisons = 0 To nbliaisons - 1
+            liaisoncourante = Liaisons(Indexliaisons)
+            ' Links of type 99 are left out of the bounds.
+            If Not liaisoncourante.type = 99 Then
+                Symbole2D = liaisoncourante.Symbole2D(liaisoncourante.IndexSymboleAffiche)
+
+                If Indexliaisons = 0 Then
+                    schema2DXmin = Symbole2D.xmin
+                    schema2DXmax = Symbole2D.xmax
+                    schema2DYmin = Symbole2D.ymin
+                    schema2DYmax = Symbole2D.ymax
+                Else
+                    schema2DXmin = Math.Min(schema2DXmin, Symbole2D.xmin)
+                    schema2DYmin = Math.Min(schema2DYmin, Symbole2D.ymin)
+
+                    schema2DXmax = Math.Max(schema2DXmax, Symbole2D.xmax)
+                    schema2DYmax = Math.Max(schema2DYmax, Symbole2D.ymax)
+                End If
+            End If
+        Next Indexliaisons
+
+        ' The width left for the diagram excludes GroupBox2, while the height uses the whole page.
+        ' A zero page size or a zero span gives a factor of 1 instead of a division by zero.
+        ' Example: page 800 wide, box 200, span 300 gives EchX = 2.
+        If TabPageSchema2D.Size.Width > 0 And schema2DXmax - schema2DXmin <> 0 Then EchX = (TabPageSchema2D.Size.Width - GroupBox2.Size.Width) / Math.Abs(schema2DXmax - schema2DXmin) Else EchX = 1
+        If TabPageSchema2D.Size.Height > 0 And schema2DYmax - schema2DYmin <> 0 Then EchY = TabPageSchema2D.Size.Height / Math.Abs(schema2DYmax - schema2DYmin) Else EchY = 1
+
+        ' The smaller factor is kept so the whole bounding box fits both ways. Example: EchX 2 and
+        ' EchY 1.5 give 1.5.
+        If EchX < EchY Then EchSchema2D = EchX Else EchSchema2D = EchY
+        If EchSchema2D = 0 Then EchSchema2D = 1
+
+        ' The origin is the page centre plus the scaled centre of the bounds, using the full
+        ' width. Example: width 800, factor 2, xmin -50, xmax 150 gives 400 + 2 * 50 = 500.
+        OxSchema = TabPageSchema2D.Size.Width / 2 + EchSchema2D * (schema2DXmax + schema2DXmin) / 2
+        OySchema = TabPageSchema2D.Size.Height / 2 + EchSchema2D * (schema2DYmax + schema2DYmin) / 2
+
+        ' Every recompute shows Form2 and rewrites the factors and origin into it.
+        Form2.Show()
+        Form2.TextBox1.Clear()
+        Form2.TextBox1.AppendText("echx=" + EchX.ToString() + ",echy=" + EchY.ToString() + vbCrLf)
+        Form2.TextBox1.AppendText("echschema2D=" & EchSchema2D & vbCrLf)
+        Form2.TextBox1.AppendText("OxSchema=" + OxSchema.ToString() + ",OySchema=" + OySchema.ToString() + vbCrLf)
+
+    End Sub
+
+    'Procédure de redimensionnement de la fenêtre
+    Private Sub TabPage1_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        CalculeEchSchema2D() 'on en profite pour recalculer l'échantillonage
+
+    End Sub
+
+    Private Sub ForceEchSchema2DAuto()
+
+        ' Also does nothing before the form is loaded.
+        CalculeEchSchema2D() 'même procédure
+
+    End Sub
+
+    Private Sub AutomatiqueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+    Private Sub ZoomToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        ' Zooms in by 10%: 1.0 becomes 1.1. The origin is not recomputed.
+        EchSchema2D = EchSchema2D + EchSchema2D * 0.1
+    End Sub
+
+    Private Sub ZoomToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Zooms out by 10% of the current value, so 1.1 becomes 0.99, not 1.0.
+        EchSchema2D = EchSchema2D - EchSchema2D * 0.1
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+
+        If SchemaMode = SchemaModes.TracerSolide Then
+            change_schema2D_Mode(SchemaModes.Inactif, "Inactif")
+        Else
+            change_schema2D_Mode(SchemaModes.TracerSolide, "Placer les points du solide")
+            Button2.Text = "Stop"
+        End If
+        ' The traced points and boolTrace are cleared both when starting and when stopping, so
+        ' each trace begins empty.
+        x1trace = 0
+        y1trace = 0
+        x2trace = 0
+        y2trace = 0
+
+        boolTrace = False
+
+
+    End Sub
+
+    'Convertit une coord 2D XY en coord 3D XYZ en fonction du plan d'affichage
+    Private Sub ConvertXY_XYZ(ByVal xe As Integer, ByVal ye As Integer, ByRef xyz As coord)
+        'on fait d'abord l'echantillonage et le calage d'origine
+        xe = xe * EchSchema2D
+        ye = ye * EchSchema2D
+        ' xe and ye are Integer, so the value is rounded after scaling and again after the origin
+        ' shift.
+        xe = xe + OxSchema
+        ye = ye + OySchema
+
+        ' Only the two axes of the displayed plane are written. The third coordinate of xyz keeps
+        ' its incoming value, and any other PlanSchema leaves xyz unchanged.
+        Select Case PlanSchema
+            Case 0
+                xyz.x = xe
+                xyz.y = ye
+            Case 1
+                xyz.y = ye
+                xyz.z = xe
+            Case 2
+                xyz.x = xe
+                xyz.z = ye
+        End Select
+    End Sub
+
+    'Convertit une coord 3D XYZ en coord 2D XY en fonction du plan d'affichage
+    Private Sub ConvertXYZ_XY(ByVal xyz As coord, ByRef xe As Integer, ByRef ye As Integer)
+        ' Same plane-to-axis mapping as ConvertXY_XYZ. In plane 1 the screen x is z.
+        Select Case PlanSchema
+            Case 0
+                xe = xyz.x
+                ye = xyz.y
+            Case 1
+                xe = xyz.z
+                ye = xyz.y
+            Case 2
+                xe = xyz.x
+                ye = xyz.z
+
+        End Select
+
+        'on fait ensuite l'echantillonage et le calage d'origine
+        xe = xe * EchSchema2D
+        ye = ye * EchSchema2D
+        xe = xe - OxSchema
+        ye = ye - OySchema
+
+    End Sub
+
+    ''' <summary>
+    ''' Leaving the 2D page returns to Inactif so no placing or tracing mode stays armed.
+    ''' </summary>
+    Private Sub TabPageSchema2D_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        change_schema2D_Mode(SchemaModes.Inactif, "Inactif")
+
+    End Sub
+
+    Private Sub TabPage1_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        rafraichissement()
+
+
+    End Sub
+
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        'Permet de bypasser l'affichage du schema juste apres une selection de la page schema 2D
+        If Me.TabControl1.SelectedTab Is Me.TabPageSchema2D And Ongl2D = False Then
+            Call rafraichissement()
+            Exit Sub
+        End If
+        Ongl2D = True
+
+    End Sub
+
+    Private Sub MainForm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            ' Escape resets the mode only on the 2D page and only while Ongl2D is False.
+            If Me.TabControl1.SelectedTab Is Me.TabPageSchema2D And Not Ongl2D Then
+                change_schema2D_Mode(SchemaModes.Inactif, "Inactif")
+                rafraichissement()
+            End If
+        End If
+    End Sub
+
+    Private Sub CopierLeSchemaEMFToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopierLeSchemaEMFToolStripMenuItem.Click
+        emf.Copier_Schema_EMF()
+
+    End Sub
+
+    Private Sub VoirLeSchéma3DToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Main is called only from unloaded. Any other state, requested included, asks the 3D view
+        ' to stop.
+        If State_visio3D = v3D.unloaded Then
+            State_visio3D = v3D.requested
+            Me.VoirLeSchéma3DToolStripMenuItem.Text = "Cacher le schéma 3D"
+            viewerdirect3d.visionneuse.Main()
+        Else
+            State_visio3D = v3D.main_request_stop
+        End If
+        Me.VoirLeSchéma3DToolStripMenuItem.Text = "Voir le schéma 3D"
+    End Sub
+
+    Private Sub AideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' aide.chm is expected in the application directory.
+        Help.ShowHelp(Me, My.Application.Info.DirectoryPath & "\aide.chm")
+
+    End Sub
+
+    Private Sub MenuStrip1_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+
+    End Sub
+
+    Private Sub RécupérerLaMaquetteOuverteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer
+
+        analyseur_contraintes.Show()
+
+        'Nouvelle maquette
+        NouveauFichier()
+        ' The imported model is not tied to the previously opened file name.
+        fichierxml = ""
+
+        analyseur_contraintes.main()
+
+        ' Solide i takes its fixed flag and colour from entry i + 1 of the analyser's list, which
+        ' is offset by one.
+        For i = 0 To Me.nbsolides
+
+            Solides(i).Initialise(TabGraphe, DrawingArea)
+            Solides(i).fixe = analyseur_contraintes.listecaractsolides(i + 1).fixe
+            Solides(i).r = analyseur_contraintes.listecaractsolides(i + 1).r
+            Solides(i).g = analyseur_contraintes.listecaractsolides(i + 1).g
+            Solides(i).b = analyseur_contraintes.listecaractsolides(i + 1).b
+
+        Next
+
+
+    End Sub
+
+    Private Sub DéplacerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DéplacerToolStripMenuItem.Click
+        change_schema2D_Mode(SchemaModes.Pan, "Translater la vue.")
+    End Sub
+
+    Private Sub TabPageSchema2D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+
+End Class
