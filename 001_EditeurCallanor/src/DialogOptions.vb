@@ -18,4 +18,13 @@ Partial Public Class DialogOptions
         Me.Close()
     End Sub
 
+    Private Sub CheckedListBox1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs)
+        ' Les deux modes de compatibilité s'excluent : cocher l'un décoche l'autre.
+        If e.NewValue = CheckState.Checked Then
+            For i = 0 To CheckedListBox1.Items.Count - 1
+                If i <> e.Index Then CheckedListBox1.SetItemChecked(i, False)
+            Next
+        End If
+    End Sub
+
 End Class

@@ -722,4 +722,126 @@ Partial Public Class MainForm
 
 #End Region
 
+#Region "Modes et édition du graphe"
+
+    ''' <summary>
+    ''' Vide le document : plus de solide, de liaison ni de point lié, propriétés remises à zéro.
+    ''' fichierxml est gardé, car InitialiseApplication le lit juste après.
+    ''' </summary>
+    Public Sub NouveauFichier()
+        Array.Clear(Liaisons, 0, Liaisons.Length)
+        Array.Clear(Solides, 0, Solides.Length)
+        nbliaisons = 0
+        nbsolides = 0
+        ListePointsLies.init()
+        Doc_Prop.NouveauDoc()
+        ChangeNomFichierEntete()
+    End Sub
+
+    ''' <summary>
+    ''' Mode DecadeWorks : chaque solide dont le nom ne finit pas par un index le reçoit, et les
+    ''' points liés qui le nomment suivent le nouveau nom.
+    ''' </summary>
+    Private Sub NomSolideCompatibleDW()
+        Dim i, j As Integer
+        Dim ancien As String
+        For i = 0 To nbsolides - 1
+            If Not Solides(i).IsNomCompatibleDW() Then
+                ancien = Solides(i).nom
+                Solides(i).NomCompatibleDW(i + 1)
+                For j = 0 To ListePointsLies.longueur - 1
+                    If ListePointsLies.liste(j).nom_solide = ancien Then ListePointsLies.liste(j).nom_solide = Solides(i).nom
+                Next
+            End If
+        Next
+    End Sub
+
+    Private Sub ModeInactif()
+        Mode = Modes.Inactif
+        ToolStripStatusLabel1.Text = "Inactif"
+        TabGraphe.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub ModeDeplaceSolide()
+        Mode = Modes.DeplaceSolide
+        ToolStripStatusLabel1.Text = "Déplacement du solide " & Solides(Solide_MouseDown).nom
+        TabGraphe.Cursor = Cursors.SizeAll
+    End Sub
+
+    Private Sub ModeCreationLiaisonsS1()
+        Mode = Modes.LiaisonSolide1
+        ToolStripStatusLabel1.Text = "Liaison : cliquer sur le premier solide."
+        TabGraphe.Cursor = Cursors.Hand
+    End Sub
+
+    Private Sub ModeCreationLiaisonsS2()
+        Mode = Modes.LiaisonSolide2
+        ToolStripStatusLabel1.Text = "Liaison avec " & Solides(ChoixSolide).nom & " : cliquer sur le second solide."
+    End Sub
+
+    ''' <summary>
+    ''' Supprime le solide index avec ses liaisons et ses points liés ; les liaisons restantes
+    ''' gardent leurs solides, dont les index au-delà descendent d'un cran.
+    ''' </summary>
+    Private Sub SupprimeSolide(ByVal index As Integer)
+        Dim i As Integer
+        For i = nbliaisons - 1 To 0 Step -1
+            If Liaisons(i).s1 = index Or Liaisons(i).s2 = index Then SupprimeLiaison(i)
+        Next
+        i = 0
+        While i < ListePointsLies.longueur
+            If ListePointsLies.liste(i).nom_solide = Solides(index).nom Then ListePointsLies.supprime(i) Else i = i + 1
+        End While
+        For i = index To nbsolides - 2
+            Solides(i) = Solides(i + 1)
+        Next
+        nbsolides = nbsolides - 1
+        Solides(nbsolides) = New solide
+        For i = 0 To nbliaisons - 1
+            If Liaisons(i).s1 > index Then Liaisons(i).s1 -= 1
+            If Liaisons(i).s2 > index Then Liaisons(i).s2 -= 1
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Supprime la liaison index ; les points des solides qui y étaient accrochés sont détachés et
+    ''' ceux des liaisons suivantes suivent leur nouvel index.
+    ''' </summary>
+    Private Sub SupprimeLiaison(ByVal index As Integer)
+        Dim i, j As Integer
+        For i = index To nbliaisons - 2
+            Liaisons(i) = Liaisons(i + 1)
+        Next
+        nbliaisons = nbliaisons - 1
+        Liaisons(nbliaisons) = New liaison
+        For i = 0 To nbsolides - 1
+            If Not Solides(i).PointsSolide Is Nothing Then
+                For j = 0 To UBound(Solides(i).PointsSolide)
+                    If Solides(i).PointsSolide(j).indexliaison = index Then
+                        Solides(i).PointsSolide(j).indexliaison = -1
+                    ElseIf Solides(i).PointsSolide(j).indexliaison > index Then
+                        Solides(i).PointsSolide(j).indexliaison -= 1
+                    End If
+                Next
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Numérote les liaisons entre une même paire de solides (n = 0, 1, 2...) pour que
+    ''' CalculeArc trace leurs arcs séparés.
+    ''' </summary>
+    Private Sub CompteLiaisonsEntreSolides()
+        Dim i, j As Integer
+        For i = 0 To nbliaisons - 1
+            Liaisons(i).n = 0
+            For j = 0 To i - 1
+                If (Liaisons(j).s1 = Liaisons(i).s1 And Liaisons(j).s2 = Liaisons(i).s2) Or
+                   (Liaisons(j).s1 = Liaisons(i).s2 And Liaisons(j).s2 = Liaisons(i).s1) Then Liaisons(i).n += 1
+            Next
+        Next
+    End Sub
+
+#End Region
+
 End Class

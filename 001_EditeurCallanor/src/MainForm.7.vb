@@ -332,5 +332,51 @@ Partial Public Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Redessine le schéma 2D : le symbole de chaque liaison, puis les traits de chaque solide,
+    ''' deux points par trait, dans la couleur du solide.
+    ''' </summary>
+    Public Sub rafraichissement()
+        Dim g As Graphics = TabPageSchema2D.CreateGraphics
+        Dim i, j, x1, y1, x2, y2 As Integer
+        g.Clear(TabPageSchema2D.BackColor)
+        For i = 0 To nbliaisons - 1
+            If Liaisons(i).type <> 99 Then Liaisons(i).TraceSymbole2D(g, PlanSchema, EchSchema2D, OxSchema, OySchema)
+        Next
+        For i = 0 To nbsolides - 1
+            If Not Solides(i).PointsSolide Is Nothing Then
+                Dim stylo As New Pen(Color.FromArgb(255, Solides(i).r, Solides(i).g, Solides(i).b), 2)
+                For j = 0 To UBound(Solides(i).PointsSolide) - 1 Step 2
+                    ConvertXYZ_XY(Solides(i).PointsSolide(j).point, x1, y1)
+                    ConvertXYZ_XY(Solides(i).PointsSolide(j + 1).point, x2, y2)
+                    g.DrawLine(stylo, x1, y1, x2, y2)
+                Next
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Choisit le plan d'affichage du schéma (0 XY, 1 YZ, 2 XZ) et montre son repère.
+    ''' </summary>
+    Private Sub ChangePlan2D(ByVal plan As Integer)
+        PlanSchema = plan
+        ToolStripStatusLabel2.Text = {"Plan XY", "Plan YZ", "Plan XZ"}(plan)
+        imagexy.Visible = (plan = Plans.PlanXY)
+        imageyz.Visible = (plan = Plans.PlanZY)
+        imagexz.Visible = (plan = Plans.PlanXZ)
+    End Sub
+
+    ''' <summary>
+    ''' Prépare nouvelleliaison, du type donné, qui suit la souris en grisé jusqu'au clic qui la
+    ''' pose.
+    ''' </summary>
+    Private Sub CreeLiaison(ByVal type As Integer)
+        nouvelleliaison = New liaison
+        nouvelleliaison.type = type
+        nouvelleliaison.nom = "L" & (nbliaisons + 1)
+        nouvelleliaison.v1.x = 1
+        nouvelleliaison.v2.y = 1
+        nouvelleliaison.InitSymbole()
+    End Sub
 
 End Class

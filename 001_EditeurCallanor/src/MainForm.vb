@@ -57,22 +57,4 @@ Partial Public Class MainForm
     Public info_psol1, info_psol2 As InfoReticule_def 'sauvegarde les coordonnées des solides sélectionnés
     Private Options As options_logiciel
 
-    ''' <summary>
-    ''' Value type: assigning it copies every field, so changing a copy leaves info_psol1 and
-    ''' info_psol2 as they were.
-    ''' </summary>
-    Public Structure InfoReticule_def 'stockage des points cliqués deux à deux pour tracer un vecteur
-        Dim Numsol As Integer
-        Dim Affich As String
-        Dim Px As Single
-        Dim py As Single
-        Dim centreX As Single
-        Dim centrey As Single
-        Dim centreImageX As Single
-        Dim centreImageY As Single
-        Dim xsol As Integer
-        Dim ysol As Integer
-        Dim pz As Single
-        Dim centreZ As Single
-    End Structure
 End Class

@@ -36,7 +36,7 @@ Public Structure distance
     End Sub
 End Structure
 
-Public Structure Liste_points_lies_def
+Friend Structure Liste_points_lies_def
     Public liste() As point_lie_def
     Public longueur As Integer
     Sub init()

@@ -1902,7 +1902,7 @@ suivant:
                 MessageBox.Show("Initialisation de directX echouée.")
                 Return
             End If
-            fenetre.Icon = My.Forms.EditeurCallanor_viewerdirect3d_visionneuse.Icon
+            fenetre.Icon = My.Forms.visionneuse.Icon
             fenetre.Show()
             MainForm.State_visio3D = 2
             'gestion de la sortie de la boucle
