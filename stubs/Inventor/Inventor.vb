@@ -531,7 +531,14 @@ Namespace Inventor
     Public Class Documents
         Public Function Add(type As DocumentTypeEnum, Optional template As String = "", Optional visible As Boolean = True) As Document
             If type = DocumentTypeEnum.kAssemblyDocumentObject Then Return New AssemblyDocument
-            Return New PartDocument
+            ' A new part has its origin: centre point, then axes X, Y and Z.
+            Dim p As New PartDocument
+            Dim o As New Point(0, 0, 0)
+            p.ComponentDefinition.WorkPoints.AddFixed(o).Name = "Centre"
+            p.ComponentDefinition.WorkAxes.AddFixed(o, New Vector(1, 0, 0)).Name = "X Axis"
+            p.ComponentDefinition.WorkAxes.AddFixed(o, New Vector(0, 1, 0)).Name = "Y Axis"
+            p.ComponentDefinition.WorkAxes.AddFixed(o, New Vector(0, 0, 1)).Name = "Z Axis"
+            Return p
         End Function
         Public Function Open(fichier As String, Optional visible As Boolean = True) As Document
             Return Lire(fichier)

@@ -1,27 +1,126 @@
 Imports System.Windows.Forms
 
+''' <summary>The converter (CallanorModInv.exe), through Module1's own code and the Inventor stand-in.</summary>
 Public Class ConvertisseurTests
 
     Private Shared ReadOnly Module1 As Type = Type.GetType("ConsoleApplication1.Module1, CallanorModInv")
 
-    Private Function Convertit(script As String, echelle As Double) As String
-        Dim sortie = Path.Combine(Path.GetTempPath(), "callanor_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(sortie)
+    Private Shared Function NouveauDossier() As String
+        Dim d = Path.Combine(Path.GetTempPath(), "callanor_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ''' <summary>Runs Main with the values the command line would give; answers "Oui" to starting Inventor.</summary>
+    Private Shared Function Convertit(script As String, sortie As String, echelle As Double) As List(Of String)
         FixeChamp(Module1, Nothing, "fichierxml", script)
         FixeChamp(Module1, Nothing, "repdst", sortie)
         FixeChamp(Module1, Nothing, "nomdst", "")
+        FixeChamp(Module1, Nothing, "repsrc", "")
         FixeChamp(Module1, Nothing, "Echelle", echelle)
         FixeChamp(Module1, Nothing, "ListePointsLies", Nothing)
-        Repond(DialogResult.Yes, Sub() Appelle(Module1, Nothing, "Main"))
-        Return sortie
+        Return Repond(DialogResult.Yes, Sub() Appelle(Module1, Nothing, "Main"))
+    End Function
+
+    Private Shared Function Lignes(fichier As String, debut As String) As String()
+        Return File.ReadAllLines(fichier).Where(Function(l) l.StartsWith(debut)).ToArray()
+    End Function
+
+    Private Shared Function Longueur(tige As String) As Double
+        Return Double.Parse(Lignes(tige, "PARAMETER d1 ")(0).Substring(13), Globalization.CultureInfo.InvariantCulture)
     End Function
 
     <Fact>
     Public Sub C1_ConstruitLaMaquette()
-        Dim sortie = Convertit(Path.GetFullPath("data/schema.xml"), 1.0)
-        Dim haut = File.ReadAllText(Path.Combine(sortie, "SchemaCinematique.iam"))
-        Assert.Contains("OCCURRENCE Bati:1", haut)
-        Assert.Contains("CONSTRAINT", haut)
+        Dim sortie = NouveauDossier()
+        Convertit(Path.GetFullPath("data/schema.xml"), sortie, 1.0)
+        Dim haut = Path.Combine(sortie, "SchemaCinematique.iam")
+        ' One sub-assembly per solid, with its colour and the grounding of the fixed solid.
+        Dim occ = Lignes(haut, "OCCURRENCE")
+        Assert.Equal(3, occ.Length)
+        Assert.Contains("Bati:1 |", occ(0)) : Assert.Contains("| True |", occ(0)) : Assert.EndsWith("255 0 0", occ(0))
+        Assert.Contains("| False |", occ(1)) : Assert.EndsWith("0 255 0", occ(1))
+        ' Constraints per joint type: pivot (flush + axis), glissière (flush + axis), rotule (point), hélicoïdale (axis + screw).
+        Dim c = Lignes(haut, "CONSTRAINT").Select(Function(l) l.Split("|"c)(0).Trim()).ToArray()
+        Assert.Equal({"CONSTRAINT Flush", "CONSTRAINT Mate", "CONSTRAINT Flush", "CONSTRAINT Mate", "CONSTRAINT Mate", "CONSTRAINT Mate", "CONSTRAINT RotateTranslate"}, c)
+        ' Bras: the pivot symbol at the origin, the glissière symbol at x = 0.1 m = 10 cm turned onto x, a rod between them, the linked point.
+        Dim bras = Lignes(Path.Combine(sortie, "Bras.iam"), "OCCURRENCE")
+        Assert.Contains("pivot_int:1", bras(0)) : Assert.Contains("| 1 0 0 0 0 1 0 0 0 0 1 0 |", bras(0))
+        Assert.Contains("gliss_ext:1", bras(1)) : Assert.Contains("| 0 0 1 10 0 1 0 0 -1 0 0 0 |", bras(1))
+        Assert.Contains("tige 1_ 0:1", bras(2))
+        Assert.StartsWith("OCCURRENCE PL1 |", bras(3))
+        Assert.Equal(2, Lignes(Path.Combine(sortie, "Bras.iam"), "CONSTRAINT Mate | tige").Length)
+        ' The rod's length is the distance between the nearest attachment points, (0,1,0) and (9,0,0).
+        Assert.Equal(Math.Sqrt(82), Longueur(Path.Combine(sortie, "tige 1_ 0.ipt")), 6)
+    End Sub
+
+    <Fact>
+    Public Sub C2_EchelleDeuxDonneDesPiecesDerivees()
+        Dim sortie = NouveauDossier()
+        Convertit(Path.GetFullPath("data/schema.xml"), sortie, 2.0)
+        Assert.True(File.Exists(Path.Combine(sortie, "pivot_ext_orig.ipt")))
+        Dim derivee = File.ReadAllLines(Path.Combine(sortie, "pivot_ext.ipt"))
+        Assert.Contains(derivee, Function(l) l.StartsWith("DERIVED 2 ") And l.EndsWith("pivot_ext_orig.ipt"))
+        ' Rods are measured between the scaled attachment points: (0,2,0) and (8,0,0).
+        Assert.Equal(Math.Sqrt(68), Longueur(Path.Combine(sortie, "tige 1_ 0.ipt")), 6)
+        Assert.True(File.Exists(Path.Combine(sortie, "SchemaCinematique.iam")))
+    End Sub
+
+    <Fact>
+    Public Sub C3_SansArgumentDemandeSurLaConsole()
+        Dim sortie = NouveauDossier()
+        Dim ancien = Console.In
+        Console.SetIn(New StringReader(Path.GetFullPath("data/schema.xml") & vbLf & sortie & vbLf & vbLf))
+        Try
+            FixeChamp(Module1, Nothing, "nomdst", "")
+            Convertit("", "", 0.0)
+        Finally
+            Console.SetIn(ancien)
+        End Try
+        Assert.Equal(1.0, Champ(Module1, Nothing, "Echelle"))
+        Assert.True(File.Exists(Path.Combine(sortie, "SchemaCinematique.iam")))
+    End Sub
+
+    <Fact>
+    Public Sub MessagesDuConvertisseur_DossierAbsentEtScriptSansLiaison()
+        Dim absent = Path.Combine(Path.GetTempPath(), "callanor_absent_" & Guid.NewGuid().ToString("N"))
+        Dim textes = Convertit(Path.GetFullPath("data/schema.xml"), absent, 1.0)
+        Assert.Contains(textes, Function(t) t.Contains("Le répertoire de création du schéma n'existe pas !"))
+        Dim sortie = NouveauDossier()
+        textes = Convertit(Path.GetFullPath("data/sans_liaison.xml"), sortie, 1.0)
+        Assert.Contains(textes, Function(t) t.Contains("Il n'y a aucune liaison en mémoire !"))
+        Assert.Empty(Directory.GetFiles(sortie))
+    End Sub
+
+    <Fact>
+    Public Sub TypeLiaison_DansLesDeuxSens()
+        Assert.Equal(1, Appelle(Module1, Nothing, "TypeLiaison", 2, True))
+        Assert.Equal(8, Appelle(Module1, Nothing, "TypeLiaison", 4096, True))
+        Assert.Equal(99, Appelle(Module1, Nothing, "TypeLiaison", 3, True))
+        Assert.Equal(2048, Appelle(Module1, Nothing, "TypeLiaison", 3, False))
+        Assert.Equal(0, Appelle(Module1, Nothing, "TypeLiaison", 42, False))
+    End Sub
+
+    <Fact>
+    Public Sub LectureScript_CouleursFixesEtPointsLies()
+        FixeChamp(Module1, Nothing, "fichierxml", Path.GetFullPath("data/schema.xml"))
+        FixeChamp(Module1, Nothing, "oXMLDoc", New Xml.XmlDocument)
+        FixeChamp(Module1, Nothing, "ListePointsLies", Nothing)
+        FixeChamp(Module1, Nothing, "nbsolides", 0)
+        Appelle(Module1, Nothing, "LectureScript")
+        Assert.Equal(4, Champ(Module1, Nothing, "nbliaisons"))
+        Assert.Equal(3, Champ(Module1, Nothing, "nbsolides"))
+        Dim solides As Array = Champ(Module1, Nothing, "Solides")
+        Assert.True(solides(0).fixe) : Assert.False(solides(1).fixe)
+        Assert.Equal(CUShort(255), solides(2).b)
+        Dim liaisons As Array = Champ(Module1, Nothing, "Liaisons")
+        ' Script codes become joint indexes: 2 pivot, 4 glissière, 16 rotule, 2048 hélicoïdale.
+        Assert.Equal({1, 2, 6, 3}, Enumerable.Range(0, 4).Select(Function(i) CInt(liaisons(i).type)).ToArray())
+        Assert.Equal(0.1, liaisons(1).o.x)
+        Assert.Equal(2, liaisons(1).s2)
+        Dim points = Champ(Module1, Nothing, "ListePointsLies")
+        Assert.Equal(1, points.longueur)
+        Assert.Equal("Bras", points.liste(0).nom_solide)
     End Sub
 
 End Class

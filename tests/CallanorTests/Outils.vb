@@ -1,6 +1,8 @@
 Imports System.Reflection
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Helpers: private members through reflection, and an answer to modal dialogs.</summary>
 Public Module Outils
 
@@ -34,7 +36,9 @@ Public Module Outils
                         If f.Modal AndAlso f.Visible Then
                             Try
                                 f.Invoke(Sub()
-                                             textes.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                             ' Mono's message box draws its text itself and keeps it in a private field.
+                                             Dim m = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                             textes.Add(f.Text & ": " & If(m Is Nothing, "", m.GetValue(f)))
                                              f.DialogResult = reponse
                                          End Sub)
                             Catch
