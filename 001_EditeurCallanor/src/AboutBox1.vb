@@ -10,7 +10,7 @@ Public NotInheritable Class AboutBox1
     ''' <summary>
     ''' This handler has no Handles clause. Button1 closes the dialog through its DialogResult.
     ''' </summary>
-    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
     End Sub
 

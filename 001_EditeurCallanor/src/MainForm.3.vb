@@ -168,6 +168,7 @@ Partial Public Class MainForm
         'TabPageSchema2D
         '
         Me.TabPageSchema2D.BackColor = System.Drawing.Color.White
+        Me.TabPageSchema2D.ContextMenuStrip = Me.ContextMenuStrip2
         Me.TabPageSchema2D.Controls.Add(Me.Label20)
         Me.TabPageSchema2D.Controls.Add(Me.TextBoxZ)
         Me.TabPageSchema2D.Controls.Add(Me.Label19)
@@ -561,13 +562,14 @@ Partial Public Class MainForm
         '
         'MenuStrip2
         '
+        Me.MenuStrip2.AutoSize = False
         Me.MenuStrip2.Dock = System.Windows.Forms.DockStyle.None
         Me.MenuStrip2.GripStyle = System.Windows.Forms.ToolStripGripStyle.Visible
         Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem3, Me.ToolStripMenuItem4, Me.ToolStripMenuItem5, Me.ZoomToolStripMenuItem})
         Me.MenuStrip2.Location = New System.Drawing.Point(3, 3)
         Me.MenuStrip2.Name = "MenuStrip2"
         Me.MenuStrip2.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
-        Me.MenuStrip2.Size = New System.Drawing.Size(276, 24)
+        Me.MenuStrip2.Size = New System.Drawing.Size(296, 24)
         Me.MenuStrip2.TabIndex = 13
         Me.MenuStrip2.Text = "MenuStrip2"
         '
@@ -1142,6 +1144,7 @@ Partial Public Class MainForm
         Me.Controls.Add(Me.MenuStrip1)
         Me.Controls.Add(Me.TabControl1)
         Me.DoubleBuffered = True
+        Me.KeyPreview = True
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.MinimumSize = New System.Drawing.Size(314, 336)

@@ -323,7 +323,7 @@ Partial Public Class MainForm
         Return base
     End Function
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim ModModeleur As String
         ModModeleur = ComboModeleur.Text
         Select Case ModModeleur
@@ -372,8 +372,8 @@ Partial Public Class MainForm
 
         EnregistreFichier(NomFichierTemp)
 
-        ' The executable path is quoted because the startup folder may contain spaces.
-        cmdl = Chr(34) + Application.StartupPath
+        ' The executable path is not quoted: Process.Start takes it whole, spaces included.
+        cmdl = Application.StartupPath
 
         'ajouter le separateur de chemin s'il n'est pas present
 
@@ -381,7 +381,7 @@ Partial Public Class MainForm
             cmdl = cmdl + "\"
         End If
 
-        cmdl = cmdl + lc + Chr(34)
+        cmdl = cmdl + lc
 
         infos = "/file=" + Chr(34) + NomFichierTemp + Chr(34)
         ' Quotes are stripped because each value is wrapped in double quotes on the command line,
@@ -406,18 +406,18 @@ Partial Public Class MainForm
         My.Computer.FileSystem.DeleteFile(NomFichierTemp)
     End Sub
 
-    Private Sub TextBox3_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox3_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Leave
     End Sub
 
 #Region "Fonctions d'affichage et d'interraction avec le graphe"
 
-    Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         ' The slider works in hundredths: a value of 150 gives a scale of 1.5.
         Echelle = TrackBar1.Value / 100
         TextBox4.Text = Echelle.ToString
     End Sub
 
-    Private Sub TextBox4_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox4_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.TextChanged
         ' On non-numeric text the box turns red and Echelle keeps its previous value.
         If IsNumeric(TextBox4.Text) Then
             Echelle = StringToDouble(TextBox4.Text)
@@ -599,7 +599,7 @@ Partial Public Class MainForm
 
 #End Region
 
-    Private Sub TabPage4_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TabPage4_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabGraphe.Paint
         ' FormLoaded keeps paint and resize from running before the form and buffers are set up.
         If FormLoaded Then
             MyBase.OnPaint(e)
@@ -607,7 +607,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabPage4_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGraphe.Resize
         If FormLoaded Then
             ' The buffer is reallocated to the new page size, except when minimized, when the size
             ' is zero.
@@ -619,7 +619,7 @@ Partial Public Class MainForm
 
 #Region "Fonction de pilotage du graphe avec la souris"
 
-    Private Sub TabPage4_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabPage4_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim i, j As Integer
             If Mode = 2 Then
@@ -641,6 +641,8 @@ Partial Public Class MainForm
                     Liaisons(nbliaisons).s1 = ChoixSolide
                     Liaisons(nbliaisons).s2 = j
                     If Liaisons(nbliaisons).Edite(Solides) = True Then
+                        Liaisons(nbliaisons).InitSymbole()
+                        Liaisons(nbliaisons).InitCouleursSymb(Solides)
                         nbliaisons = nbliaisons + 1
                         RenduGraphe()
                     End If
@@ -673,7 +675,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabPage4_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseDown
         Dim i As Integer
         ' Dragging can start only from the idle mode. The first solid hit in index order is the
         ' one moved.
@@ -690,13 +692,13 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabPage4_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseUp
         If Mode = 1 Then
             ModeInactif()
         End If
     End Sub
 
-    Private Sub TabPage4_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabPage4_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseMove
         Dim i As Integer
         If Mode = 1 Then
             Solides(Solide_MouseDown).NewRenderPosition(e.X, e.Y)
@@ -714,10 +716,54 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabPage4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGraphe.MouseLeave
         ' Leaving the page cancels any drag or joint creation in progress.
         ModeInactif()
         RenduGraphe()
+    End Sub
+
+#End Region
+
+#Region "Menu contextuel et barre d'outils du graphe, onglet Production"
+
+    ''' <summary>
+    ''' Le nouveau solide prend la case libre à nbsolides ; il n'est compté qu'après OK.
+    ''' </summary>
+    Private Sub CréerUnSolideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CréerUnSolideToolStripMenuItem.Click, ToolStripButton4.Click
+        ModeInactif()
+        Solides(nbsolides).nom = "Solide " & (nbsolides + 1)
+        Solides(nbsolides).Initialise(TabGraphe, DrawingArea)
+        Solides(nbsolides).EditeSolide(ListePointsLies)
+        If DialogSolide.DialogResult = DialogResult.OK Then
+            nbsolides = nbsolides + 1
+        Else
+            Solides(nbsolides) = New solide
+        End If
+        RenduGraphe()
+    End Sub
+
+    Private Sub CréerDesLiaisonsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CréerDesLiaisonsToolStripMenuItem.Click, ToolStripButton6.Click
+        ModeCreationLiaisonsS1()
+    End Sub
+
+    Private Sub SupprimerUnSolideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SupprimerUnSolideToolStripMenuItem.Click, ToolStripButton5.Click
+        Mode = Modes.SupprimeSolide
+        ToolStripStatusLabel1.Text = "Cliquer sur le solide à supprimer."
+    End Sub
+
+    Private Sub SupprimerUneLiaisonToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SupprimerUneLiaisonToolStripMenuItem.Click, ToolStripButton7.Click
+        Mode = Modes.SupprimeLiaison
+        ToolStripStatusLabel1.Text = "Cliquer sur la liaison à supprimer."
+    End Sub
+
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+            TextBox2.Text = FolderBrowserDialog1.SelectedPath
+        End If
+    End Sub
+
+    Private Sub ComboModeleur_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboModeleur.SelectedIndexChanged
+        InitComboSetLiaisons()
     End Sub
 
 #End Region
@@ -736,6 +782,7 @@ Partial Public Class MainForm
         ListePointsLies.init()
         Doc_Prop.NouveauDoc()
         ChangeNomFichierEntete()
+        BloqueSchema(False)
     End Sub
 
     ''' <summary>

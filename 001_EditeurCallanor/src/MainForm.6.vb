@@ -71,23 +71,23 @@ Partial Public Class MainForm
         End If
 
         ' Screen x maps to X in planes 0 and 2 and to Z in plane 1. Screen y maps to Y in planes 0
-        ' and 1 and to Z in plane 2. Example: x_coord 50, EchSchema2D 2, OxSchema 10 gives 110.
+        ' and 1 and to Z in plane 2. Example: x_coord 50, EchSchema2D 2, OxSchema 10 gives 30.
         Select Case PlanSchema
             Case 0
                 'plan XY
-                convert_info_psol.point.x = (info_reti.x_coord * EchSchema2D + OxSchema)
-                convert_info_psol.point.y = (info_reti.y_coord * EchSchema2D + OySchema)
+                convert_info_psol.point.x = (info_reti.x_coord + OxSchema) / EchSchema2D
+                convert_info_psol.point.y = (info_reti.y_coord + OySchema) / EchSchema2D
                 convert_info_psol.point.z = p1_main.z
             Case 1
                 'plan YZ
                 convert_info_psol.point.x = p1_main.x
-                convert_info_psol.point.y = (info_reti.y_coord * EchSchema2D + OySchema)
-                convert_info_psol.point.z = (info_reti.x_coord * EchSchema2D + OxSchema)
+                convert_info_psol.point.y = (info_reti.y_coord + OySchema) / EchSchema2D
+                convert_info_psol.point.z = (info_reti.x_coord + OxSchema) / EchSchema2D
             Case 2
                 'plan XZ
-                convert_info_psol.point.x = (info_reti.x_coord * EchSchema2D + OxSchema)
+                convert_info_psol.point.x = (info_reti.x_coord + OxSchema) / EchSchema2D
                 convert_info_psol.point.y = p1_main.y
-                convert_info_psol.point.z = (info_reti.y_coord * EchSchema2D + OySchema)
+                convert_info_psol.point.z = (info_reti.y_coord + OySchema) / EchSchema2D
         End Select
 
     End Function
@@ -95,7 +95,7 @@ Partial Public Class MainForm
     ''' Dispatches on SchemaMode: 2 drags a joint, 100 to 113 places a new joint, 4 moves the
     ''' reticle or traces an axis, and 5 pans. The coordinate boxes are updated in every mode.
     ''' </summary>
-    Private Sub callanorc_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub callanorc_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, TabPageSchema2D.MouseMove
         Dim mongraph As Graphics = TabPageSchema2D.CreateGraphics ' pour le tracé
         Dim mapos As coord
         Dim i, j, deltax, deltay As Integer
@@ -114,17 +114,17 @@ Partial Public Class MainForm
             'On modifie maintenant la position de la liaison dans le schema
             If PlanSchema = 0 Then
                 ' Only the two in-plane coordinates change, and the depth coordinate is kept.
-                ' Example: e.X 200, EchSchema2D 2, OxSchema 10 gives 90.
-                Liaisons(Me.surliaison).o.x = (e.X / EchSchema2D) - OxSchema
-                Liaisons(Me.surliaison).o.y = (e.Y / EchSchema2D) - OySchema
+                ' Example: e.X 200, EchSchema2D 2, OxSchema 10 gives 105.
+                Liaisons(Me.surliaison).o.x = (e.X + OxSchema) / EchSchema2D
+                Liaisons(Me.surliaison).o.y = (e.Y + OySchema) / EchSchema2D
             End If
             If PlanSchema = 1 Then
-                Liaisons(Me.surliaison).o.z = (e.X / EchSchema2D) - OxSchema
-                Liaisons(Me.surliaison).o.y = (e.Y / EchSchema2D) - OySchema
+                Liaisons(Me.surliaison).o.z = (e.X + OxSchema) / EchSchema2D
+                Liaisons(Me.surliaison).o.y = (e.Y + OySchema) / EchSchema2D
             End If
             If PlanSchema = 2 Then
-                Liaisons(Me.surliaison).o.x = (e.X / EchSchema2D) - OxSchema
-                Liaisons(Me.surliaison).o.z = (e.Y / EchSchema2D) - OySchema
+                Liaisons(Me.surliaison).o.x = (e.X + OxSchema) / EchSchema2D
+                Liaisons(Me.surliaison).o.z = (e.Y + OySchema) / EchSchema2D
             End If
 
             'on rectifie les pts de construction des solides qui servent à tracer les axes
@@ -267,7 +267,7 @@ Partial Public Class MainForm
         Me.rota = False
         Me.change_schema2D_Mode(0, "Inactif.")
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         If Me.SchemaMode = 1 Then
             change_schema2D_Mode(0, "Inactif.")
         Else
@@ -278,22 +278,22 @@ Partial Public Class MainForm
     ''' <summary>
     ''' A second click while in mode 1 returns to the inactive mode.
     ''' </summary>
-    Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
         If Me.SchemaMode = 1 Then
             change_schema2D_Mode(0, "Inactif")
         Else
             change_schema2D_Mode(1, "Cliquer sur la liaison à tourner")
         End If
     End Sub
-    Private Sub PlanXYToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PlanXYToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlanXYToolStripMenuItem.Click
         Me.ChangePlan2D(0)
         rafraichissement()
     End Sub
-    Private Sub PlanYZToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PlanYZToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlanYZToolStripMenuItem.Click
         Me.ChangePlan2D(1)
         rafraichissement()
     End Sub
-    Private Sub PlanXZToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PlanXZToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlanXZToolStripMenuItem.Click
         Me.ChangePlan2D(2)
         rafraichissement()
     End Sub
@@ -389,7 +389,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Each tool click sets its own mode code and starts a joint of the matching type.
     ''' </summary>
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
         sender.BorderStyle = BorderStyle.FixedSingle
         change_schema2D_Mode(103, "Cliquer pour poser une glissière")
         CreeLiaison(TypesLiaisons.Glissière)
@@ -398,118 +398,118 @@ Partial Public Class MainForm
     ''' The border stays while this tool's mode is active, so the selected tool remains marked after
     ''' the pointer leaves it.
     ''' </summary>
-    Private Sub PictureBox1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
         If Me.SchemaMode <> 103 Then
             Me.PictureBox1.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox1.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox2_MouseHover1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox2_MouseHover1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseHover, PictureBox2.MouseHover, PictureBox3.MouseHover, PictureBox4.MouseHover, PictureBox5.MouseHover, PictureBox6.MouseHover, PictureBox7.MouseHover, PictureBox8.MouseHover, PictureBox9.MouseHover, PictureBox10.MouseHover, PictureBox11.MouseHover
         sender.BorderStyle = BorderStyle.Fixed3D
     End Sub
-    Private Sub PictureBox2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         sender.BorderStyle = BorderStyle.FixedSingle
         change_schema2D_Mode(102, "Cliquer pour poser un pivot")
         CreeLiaison(TypesLiaisons.Pivot)
     End Sub
-    Private Sub PictureBox2_MouseLeave1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox2_MouseLeave1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseLeave
         If Me.SchemaMode <> 102 Then
             Me.PictureBox2.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox2.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
         change_schema2D_Mode(104, "Cliquer pour poser une hélicoïdale")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Hélicoïdale)
     End Sub
-    Private Sub PictureBox3_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox3_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.MouseLeave
         If Me.SchemaMode <> 104 Then
             Me.PictureBox3.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox3.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.Click
         change_schema2D_Mode(105, "Cliquer pour poser une pivot glissant")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.PivotGlissant)
     End Sub
-    Private Sub PictureBox4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.MouseLeave
         If Me.SchemaMode <> 105 Then
             Me.PictureBox4.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox4.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
         change_schema2D_Mode(106, "Cliquer pour poser une rotule à doigt")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.RotuleADoigt)
     End Sub
-    Private Sub PictureBox5_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox5_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.MouseLeave
         If Me.SchemaMode <> 106 Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox7.Click
         change_schema2D_Mode(101, "Cliquer pour poser un encastrement")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Encastrement)
     End Sub
-    Private Sub PictureBox7_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox7_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox7.MouseLeave
         If Me.SchemaMode <> 101 Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox8.Click
         change_schema2D_Mode(108, "Cliquer pour poser un appui plan")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.AppuiPlan)
     End Sub
-    Private Sub PictureBox8_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox8_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox8.MouseLeave
         If Me.SchemaMode <> 108 Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox9.Click
         change_schema2D_Mode(111, "Cliquer pour poser un contact ponctuel")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Ponctuelle)
     End Sub
-    Private Sub PictureBox9_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox9_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox9.MouseLeave
         If Me.SchemaMode <> 111 Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox10.Click
         change_schema2D_Mode(110, "Cliquer pour poser un contact linéaire annulaire")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.LinéaireAnnulaire)
     End Sub
-    Private Sub PictureBox10_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox10_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox10.MouseLeave
         If Me.SchemaMode <> 110 Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox11.Click
         change_schema2D_Mode(109, "Cliquer pour poser un contact linéaire rectiligne")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.LinéaireRectiligne)
     End Sub
-    Private Sub PictureBox11_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox11_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox11.MouseLeave
         If Me.SchemaMode <> 109 Then
             sender.BorderStyle = BorderStyle.None
         Else
@@ -521,7 +521,7 @@ Partial Public Class MainForm
     ''' Releasing the button ends a pan drag. It also ends a joint move, where surliaison -1 means
     ''' no joint is held.
     ''' </summary>
-    Private Sub TabPageSchema2D_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabPageSchema2D_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, TabPageSchema2D.MouseUp
         Me.isDrag = False
         If Me.SchemaMode = 2 Then
             Me.change_schema2D_Mode(0, "Inactif")
@@ -529,13 +529,13 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub PictureBox6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.Click
         change_schema2D_Mode(107, "Cliquer pour poser une rotule")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Rotule)
     End Sub
 
-    Private Sub PictureBox6_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox6_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.MouseLeave
         If Me.SchemaMode <> 107 Then
             Me.PictureBox6.BorderStyle = BorderStyle.None
         Else

@@ -68,7 +68,7 @@ Partial Public Class MainForm
     End Enum
 
     'Procédure de calcul de l'échantillonage pour l'affichage du schéma 2D
-    Private Sub CalculeEchSchema2D()
+    Private Sub CalculeEchSchema2D(Optional ByVal garderEchelle As Boolean = False)
         Dim schema2DXmin As Double
         Dim schema2DXmax As Double
         Dim schema2DYmin As Double
@@ -88,24 +88,28 @@ Partial Public Class MainForm
         Dim Indexliaisons As Integer
         Dim liaisoncourante As liaison
         Dim Symbole2D As Symbole2D.symbol_def
+        Dim cx, cy As Double
 
         For Indexliaisons = 0 To nbliaisons - 1
             liaisoncourante = Liaisons(Indexliaisons)
             ' Links of type 99 are left out of the bounds.
             If Not liaisoncourante.type = 99 Then
                 Symbole2D = liaisoncourante.Symbole2D(liaisoncourante.IndexSymboleAffiche)
+                ' The symbol's bounds are around its centre: the joint's position in the plane is added.
+                cx = If(PlanSchema = Plans.PlanZY, liaisoncourante.o.z, liaisoncourante.o.x)
+                cy = If(PlanSchema = Plans.PlanXZ, liaisoncourante.o.z, liaisoncourante.o.y)
 
                 If Indexliaisons = 0 Then
-                    schema2DXmin = Symbole2D.xmin
-                    schema2DXmax = Symbole2D.xmax
-                    schema2DYmin = Symbole2D.ymin
-                    schema2DYmax = Symbole2D.ymax
+                    schema2DXmin = cx + Symbole2D.xmin
+                    schema2DXmax = cx + Symbole2D.xmax
+                    schema2DYmin = cy + Symbole2D.ymin
+                    schema2DYmax = cy + Symbole2D.ymax
                 Else
-                    schema2DXmin = Math.Min(schema2DXmin, Symbole2D.xmin)
-                    schema2DYmin = Math.Min(schema2DYmin, Symbole2D.ymin)
+                    schema2DXmin = Math.Min(schema2DXmin, cx + Symbole2D.xmin)
+                    schema2DYmin = Math.Min(schema2DYmin, cy + Symbole2D.ymin)
 
-                    schema2DXmax = Math.Max(schema2DXmax, Symbole2D.xmax)
-                    schema2DYmax = Math.Max(schema2DYmax, Symbole2D.ymax)
+                    schema2DXmax = Math.Max(schema2DXmax, cx + Symbole2D.xmax)
+                    schema2DYmax = Math.Max(schema2DYmax, cy + Symbole2D.ymax)
                 End If
             End If
         Next Indexliaisons
@@ -118,13 +122,16 @@ Partial Public Class MainForm
 
         ' The smaller factor is kept so the whole bounding box fits both ways. Example: EchX 2 and
         ' EchY 1.5 give 1.5.
-        If EchX < EchY Then EchSchema2D = EchX Else EchSchema2D = EchY
-        If EchSchema2D = 0 Then EchSchema2D = 1
+        ' Auto-centrage keeps the zoom and only moves the origin.
+        If Not garderEchelle Then
+            If EchX < EchY Then EchSchema2D = EchX Else EchSchema2D = EchY
+            If EchSchema2D = 0 Then EchSchema2D = 1
+        End If
 
-        ' The origin is the page centre plus the scaled centre of the bounds, using the full
-        ' width. Example: width 800, factor 2, xmin -50, xmax 150 gives 400 + 2 * 50 = 500.
-        OxSchema = TabPageSchema2D.Size.Width / 2 + EchSchema2D * (schema2DXmax + schema2DXmin) / 2
-        OySchema = TabPageSchema2D.Size.Height / 2 + EchSchema2D * (schema2DYmax + schema2DYmin) / 2
+        ' The origin puts the scaled centre of the bounds at the page centre, using the full
+        ' width. Example: width 800, factor 2, xmin -50, xmax 150 gives 2 * 50 - 400 = -300.
+        OxSchema = EchSchema2D * (schema2DXmax + schema2DXmin) / 2 - TabPageSchema2D.Size.Width / 2
+        OySchema = EchSchema2D * (schema2DYmax + schema2DYmin) / 2 - TabPageSchema2D.Size.Height / 2
 
         ' Every recompute shows Form2 and rewrites the factors and origin into it.
         Form2.Show()
@@ -136,7 +143,7 @@ Partial Public Class MainForm
     End Sub
 
     'Procédure de redimensionnement de la fenêtre
-    Private Sub TabPage1_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabPage1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageSchema2D.Resize
 
         CalculeEchSchema2D() 'on en profite pour recalculer l'échantillonage
 
@@ -149,19 +156,22 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub AutomatiqueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub AutomatiqueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutomatiqueToolStripMenuItem.Click
+        ForceEchSchema2DAuto()
+        rafraichissement()
     End Sub
 
-    Private Sub ZoomToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ZoomToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomToolStripMenuItem1.Click
 
         ' Zooms in by 10%: 1.0 becomes 1.1. The origin is not recomputed.
         EchSchema2D = EchSchema2D + EchSchema2D * 0.1
+        rafraichissement()
     End Sub
 
-    Private Sub ZoomToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ZoomToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomToolStripMenuItem2.Click
         ' Zooms out by 10% of the current value, so 1.1 becomes 0.99, not 1.0.
         EchSchema2D = EchSchema2D - EchSchema2D * 0.1
+        rafraichissement()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -186,13 +196,11 @@ Partial Public Class MainForm
 
     'Convertit une coord 2D XY en coord 3D XYZ en fonction du plan d'affichage
     Private Sub ConvertXY_XYZ(ByVal xe As Integer, ByVal ye As Integer, ByRef xyz As coord)
-        'on fait d'abord l'echantillonage et le calage d'origine
-        xe = xe * EchSchema2D
-        ye = ye * EchSchema2D
-        ' xe and ye are Integer, so the value is rounded after scaling and again after the origin
-        ' shift.
-        xe = xe + OxSchema
-        ye = ye + OySchema
+        'on fait d'abord le calage d'origine et l'echantillonage, inverses de ConvertXYZ_XY
+        ' xe and ye are Integer, so the value is rounded once the origin is added and the scale
+        ' taken off.
+        xe = (xe + OxSchema) / EchSchema2D
+        ye = (ye + OySchema) / EchSchema2D
 
         ' Only the two axes of the displayed plane are written. The third coordinate of xyz keeps
         ' its incoming value, and any other PlanSchema leaves xyz unchanged.
@@ -236,26 +244,26 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Leaving the 2D page returns to Inactif so no placing or tracing mode stays armed.
     ''' </summary>
-    Private Sub TabPageSchema2D_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabPageSchema2D_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageSchema2D.Leave
 
         change_schema2D_Mode(SchemaModes.Inactif, "Inactif")
 
     End Sub
 
-    Private Sub TabPage1_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabPage1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageSchema2D.Enter
 
         rafraichissement()
 
 
     End Sub
 
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         'Permet de bypasser l'affichage du schema juste apres une selection de la page schema 2D
         If Me.TabControl1.SelectedTab Is Me.TabPageSchema2D And Ongl2D = False Then
             Call rafraichissement()
             Exit Sub
         End If
-        Ongl2D = True
+        BloqueSchema(True)
 
     End Sub
 
@@ -274,7 +282,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub VoirLeSchéma3DToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VoirLeSchéma3DToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VoirLeSchéma3DToolStripMenuItem.Click
         ' Main is called only from unloaded. Any other state, requested included, asks the 3D view
         ' to stop.
         If State_visio3D = v3D.unloaded Then
@@ -287,7 +295,7 @@ Partial Public Class MainForm
         Me.VoirLeSchéma3DToolStripMenuItem.Text = "Voir le schéma 3D"
     End Sub
 
-    Private Sub AideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AideToolStripMenuItem.Click
         ' aide.chm is expected in the application directory.
         Help.ShowHelp(Me, My.Application.Info.DirectoryPath & "\aide.chm")
 
@@ -297,7 +305,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub RécupérerLaMaquetteOuverteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RécupérerLaMaquetteOuverteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RécupérerLaMaquetteOuverteToolStripMenuItem.Click
         Dim i As Integer
 
         analyseur_contraintes.Show()
@@ -330,6 +338,152 @@ Partial Public Class MainForm
 
     Private Sub TabPageSchema2D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
+    End Sub
+
+    ''' <summary>
+    ''' Index de la liaison dont le symbole affiché contient le point (x, y) de la page, ou -1.
+    ''' </summary>
+    Private Function QuelleLiaisonSurSchema(ByVal x As Integer, ByVal y As Integer) As Integer
+        Dim i As Integer
+        For i = 0 To nbliaisons - 1
+            If Liaisons(i).type <> 99 Then
+                With Liaisons(i).Symbole2D(Liaisons(i).IndexSymboleAffiche)
+                    If x >= .xmin_clic And x <= .xmax_clic And y >= .ymin_clic And y <= .ymax_clic Then Return i
+                End With
+            End If
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' Solide auquel appartient l'objet visé : le solide du point, ou pour un point d'accroche le
+    ''' solide de son calque (0 : s1, 1 : s2) ; -1 dans le vide.
+    ''' </summary>
+    Private Function SolideDuPoint(ByVal info As InfoReticule_def) As Integer
+        Select Case info.typeobjet
+            Case 1
+                Return info.indexobjet
+            Case 2
+                If info.layer = 0 Then Return Liaisons(info.indexobjet).s1
+                Return Liaisons(info.indexobjet).s2
+        End Select
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' Appui dans le schéma : sur une liaison en mode inactif, commence son déplacement (mode 2) ;
+    ''' en mode translation, commence le glissement de la vue.
+    ''' </summary>
+    Private Sub callanorc_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, TabPageSchema2D.MouseDown
+        If Ongl2D Or e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        If SchemaMode = SchemaModes.Inactif Then
+            surliaison = QuelleLiaisonSurSchema(e.X, e.Y)
+            If surliaison >= 0 Then change_schema2D_Mode(SchemaModes.DéplacerLiaison, "Déplacement de " & Liaisons(surliaison).nom)
+        ElseIf SchemaMode = SchemaModes.Pan Then
+            isDrag = True
+            DragFromX = e.X
+            DragFromY = e.Y
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Clic dans le schéma selon le mode : tourner ou effacer une liaison, poser la liaison
+    ''' préparée avec deux nouveaux solides, ou tracer un solide point après point.
+    ''' </summary>
+    Private Sub callanorc_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick, TabPageSchema2D.MouseClick
+        Dim i As Integer
+        If Ongl2D Or e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        Select Case SchemaMode
+            Case SchemaModes.RotationLiaison
+                i = QuelleLiaisonSurSchema(e.X, e.Y)
+                If i >= 0 Then tracerota(i)
+            Case SchemaModes.SupprimeLiaison
+                i = QuelleLiaisonSurSchema(e.X, e.Y)
+                If i < 0 Then Exit Sub
+                SupprimeLiaison(i)
+                change_schema2D_Mode(SchemaModes.Inactif, "Inactif")
+            Case SchemaModes.PlaceLiaisonEncastrement To SchemaModes.PlaceLiaisonTPR
+                ConvertXY_XYZ(e.X, e.Y, nouvelleliaison.o)
+                nouvelleliaison.s1 = CreeSolideTemp()
+                nouvelleliaison.s2 = CreeSolideTemp()
+                nouvelleliaison.InitCouleursSymb(Solides)
+                Liaisons(nbliaisons) = nouvelleliaison
+                nbliaisons = nbliaisons + 1
+                CreeLiaison(nouvelleliaison.type)
+            Case SchemaModes.TracerSolide
+                xreticule = e.X
+                yreticule = e.Y
+                Placereticule()
+                If Not boolTrace Then
+                    info_psol1 = SousReticule(8)
+                    x1trace = info_psol1.x_coord
+                    y1trace = info_psol1.y_coord
+                    boolTrace = True
+                    Exit Sub
+                End If
+                info_psol2 = SousReticule(8)
+                TraceTrait()
+            Case Else
+                Exit Sub
+        End Select
+        rafraichissement()
+    End Sub
+
+    ''' <summary>
+    ''' Ajoute le trait info_psol1 - info_psol2 au solide de ses extrémités. Deux solides différents
+    ''' sont fusionnés après le choix de l'utilisateur (CEC 1, CEC 2 ; Annuler abandonne le trait).
+    ''' </summary>
+    Private Sub TraceTrait()
+        Dim sa As Integer = SolideDuPoint(info_psol1)
+        Dim sb As Integer = SolideDuPoint(info_psol2)
+        Dim garde As Integer = Math.Max(sa, sb)
+        If sa >= 0 And sb >= 0 And sa <> sb Then
+            DialogChoixCEC.LabelNomCEC1.Text = Solides(sa).nom
+            DialogChoixCEC.LabelNomCEC2.Text = Solides(sb).nom
+            DialogChoixCEC.LabelCEC1.BackColor = Color.FromArgb(255, Solides(sa).r, Solides(sa).g, Solides(sa).b)
+            DialogChoixCEC.LabelCEC2.BackColor = Color.FromArgb(255, Solides(sb).r, Solides(sb).g, Solides(sb).b)
+            Select Case DialogChoixCEC.ShowDialog()
+                Case DialogResult.OK
+                    FusionSolides(sa, sb)
+                    garde = If(sb < sa, sa - 1, sa)
+                Case DialogResult.Cancel
+                    FusionSolides(sb, sa)
+                    garde = If(sa < sb, sb - 1, sb)
+                Case Else
+                    garde = -1
+            End Select
+        End If
+        If garde >= 0 Then
+            Solides(garde).AjoutePoint(convert_info_psol(info_psol1))
+            Solides(garde).AjoutePoint(convert_info_psol(info_psol2))
+        End If
+        If CheckBoxEnchainer.Checked Then
+            info_psol1 = info_psol2
+            x1trace = info_psol1.x_coord
+            y1trace = info_psol1.y_coord
+        Else
+            boolTrace = False
+        End If
+    End Sub
+
+    Private Sub TabPageSchema2D_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPageSchema2D.Paint
+        If FormLoaded And Not Ongl2D Then rafraichissement()
+    End Sub
+
+    Private Sub AutocentrageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutocentrageToolStripMenuItem.Click
+        CalculeEchSchema2D(True)
+        rafraichissement()
+    End Sub
+
+    ''' <summary>
+    ''' Ongl2D bloque le schéma après un passage par un autre onglet ; Label20 le dit et les menus
+    ''' Plan et Vue s'éteignent. Un nouveau document le débloque.
+    ''' </summary>
+    Private Sub BloqueSchema(ByVal bloque As Boolean)
+        Ongl2D = bloque
+        Label20.Visible = bloque
+        ToolStripMenuItem5.Enabled = Not bloque
+        ZoomToolStripMenuItem.Enabled = Not bloque
     End Sub
 
     ''' <summary>

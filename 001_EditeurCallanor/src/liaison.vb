@@ -155,7 +155,7 @@ Public Structure liaison
         DialogLiaison.TextBox1.Text = nom
 
         If type = 99 Then
-            DialogLiaison.ComboType.SelectedIndex = DialogLiaison.ComboType.Items.Count
+            DialogLiaison.ComboType.SelectedIndex = DialogLiaison.ComboType.Items.Count - 1
         Else
             DialogLiaison.ComboType.SelectedIndex = type
         End If
@@ -215,7 +215,7 @@ Public Structure liaison
 
             res = True
             nom = DialogLiaison.TextBox1.Text
-            If DialogLiaison.ComboType.SelectedIndex = DialogLiaison.ComboType.Items.Count Then
+            If DialogLiaison.ComboType.SelectedIndex = DialogLiaison.ComboType.Items.Count - 1 Then
                 type = 99
             Else
                 type = DialogLiaison.ComboType.SelectedIndex
@@ -307,8 +307,8 @@ Public Structure liaison
                     Symbole2D(idsymb).angle = Trigo.Angle(0, 0, v1.z, v1.y) * 180.0# / Math.PI
                 End If
             Case 2
-                xsymb = o.z * echellevisu
-                ysymb = o.x * echellevisu
+                xsymb = o.x * echellevisu
+                ysymb = o.z * echellevisu
                 If v1.x = 0 And v1.y <> 0 And v1.z = 0 Then
                     idsymb = 1
                     Symbole2D(idsymb).angle = 0
