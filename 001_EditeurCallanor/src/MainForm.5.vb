@@ -577,6 +577,10 @@ Partial Public Class MainForm
 
         CompteLiaisonsEntreSolides()
 
+        ' Arcs join the solids' render positions, so these follow x_diagram and y_diagram first.
+        For i = 0 To nbsolides - 1
+            Solides(i).InitRender()
+        Next
 
         ' Joint curves are drawn before the solids, so the solids cover them.
         If nbliaisons > 0 Then

@@ -75,7 +75,7 @@ Public Structure solide
         stylo.Dispose()
 fin:    Exit Sub
     End Sub
-    Private Sub InitRender()
+    Public Sub InitRender()
         ' Diagram coordinates are percentages of the tab page. For example, 50 on an
         ' 800-pixel-wide page gives 400.
         xRender = CInt(x_diagram * tabpage.Width / 100)

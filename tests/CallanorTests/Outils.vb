@@ -3,43 +3,111 @@ Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>Helpers: private members through reflection, and an answer to modal dialogs.</summary>
+''' <summary>Helpers: members reached through reflection, and answers to modal dialogs.</summary>
 Public Module Outils
 
+    Private Const Tous As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static Or BindingFlags.Instance
+
+    ''' <summary>A field or property (WithEvents controls are properties) of an object or a type.</summary>
     Public Function Champ(t As Type, cible As Object, nom As String) As Object
-        Return t.GetField(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static Or BindingFlags.Instance).GetValue(cible)
+        Dim f = t.GetField(nom, Tous)
+        If f IsNot Nothing Then Return f.GetValue(cible)
+        Return t.GetProperty(nom, Tous).GetValue(cible)
+    End Function
+
+    Public Function Champ(cible As Object, nom As String) As Object
+        Return Champ(cible.GetType(), cible, nom)
     End Function
 
     Public Sub FixeChamp(t As Type, cible As Object, nom As String, valeur As Object)
-        t.GetField(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static Or BindingFlags.Instance).SetValue(cible, valeur)
+        t.GetField(nom, Tous).SetValue(cible, valeur)
     End Sub
 
     Public Function Appelle(t As Type, cible As Object, nom As String, ParamArray args As Object()) As Object
         Try
-            Return t.GetMethod(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static Or BindingFlags.Instance).Invoke(cible, args)
+            Return t.GetMethod(nom, Tous).Invoke(cible, args)
         Catch ex As TargetInvocationException
             Throw ex.InnerException
         End Try
     End Function
 
+    Public Function AppelleSur(cible As Object, nom As String, ParamArray args As Object()) As Object
+        Return Appelle(cible.GetType(), cible, nom, args)
+    End Function
+
+    ''' <summary>The default instance of a form of the editor (My.Forms).</summary>
+    Public Function Forme(nom As String) As Form
+        Dim projet = Type.GetType("EditeurCallanor.My.MyProject, EditeurCallanor")
+        Return Champ(Champ(projet, Nothing, "Forms"), nom)
+    End Function
+
+    Private porteur As Form
+
     ''' <summary>
-    ''' Answers every modal message box that opens while action runs, and returns their texts.
+    ''' Runs action on one thread kept for every window of the tests, with its message loop, as the
+    ''' program's own thread would.
     ''' </summary>
-    Public Function Repond(reponse As DialogResult, action As Action) As List(Of String)
+    Public Sub SurUI(action As Action)
+        If porteur Is Nothing Then
+            Dim pret As New ManualResetEvent(False)
+            Dim ui As New Thread(Sub()
+                                     porteur = New Form
+                                     Dim h = porteur.Handle
+                                     pret.Set()
+                                     Application.Run()
+                                 End Sub) With {.IsBackground = True}
+            ui.SetApartmentState(ApartmentState.STA)
+            ui.Start()
+            pret.WaitOne()
+        End If
+        Dim erreur As Exception = Nothing
+        porteur.Invoke(Sub()
+                           Try
+                               action()
+                           Catch ex As Exception
+                               erreur = ex
+                           End Try
+                       End Sub)
+        If erreur IsNot Nothing Then Throw New Exception(erreur.Message, erreur)
+    End Sub
+
+    ''' <summary>The editor's main window, shown and loaded once.</summary>
+    Public Function Principale() As Form
+        Dim f As Form = Nothing
+        SurUI(Sub()
+                  f = Forme("MainForm")
+                  If Not f.Visible Then f.Show()
+              End Sub)
+        Return f
+    End Function
+
+    Public Sub Clic(cible As Object, nom As String)
+        Dim c = Champ(cible, nom)
+        If TypeOf c Is ToolStripItem Then CType(c, ToolStripItem).PerformClick() Else CType(c, Button).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Answers every modal window that opens while action runs: remplit (if given) runs on it
+    ''' first. Returns the texts of the message boxes met.
+    ''' </summary>
+    Public Function Repond(reponse As DialogResult, action As Action, Optional remplit As Action(Of Form) = Nothing) As List(Of String)
         Dim textes As New List(Of String)
         Dim fini As Boolean = False
         Dim veilleur As New Thread(
             Sub()
                 While Not fini
                     Thread.Sleep(100)
+                    If fini Then Exit While
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                         If f.Modal AndAlso f.Visible Then
                             Try
                                 f.Invoke(Sub()
                                              ' Mono's message box draws its text itself and keeps it in a private field.
-                                             Dim m = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                             Dim m = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                              textes.Add(f.Text & ": " & If(m Is Nothing, "", m.GetValue(f)))
-                                             f.DialogResult = reponse
+                                             If remplit IsNot Nothing AndAlso m Is Nothing Then remplit(f)
+                                             Dim bouton = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = reponse)
+                                             If bouton IsNot Nothing Then bouton.PerformClick() Else f.DialogResult = reponse
                                          End Sub)
                             Catch
                             End Try
@@ -49,11 +117,16 @@ Public Module Outils
             End Sub) With {.IsBackground = True}
         veilleur.Start()
         Try
-            action()
+            SurUI(action)
         Finally
             fini = True
+            veilleur.Join()
         End Try
         Return textes
+    End Function
+
+    Public Function Temporaire(extension As String) As String
+        Return Path.Combine(Path.GetTempPath(), "callanor_" & Guid.NewGuid().ToString("N") & extension)
     End Function
 
 End Module
