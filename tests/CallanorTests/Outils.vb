@@ -107,6 +107,8 @@ Public Module Outils
                                              textes.Add(f.Text & ": " & If(m Is Nothing, "", m.GetValue(f)))
                                              If remplit IsNot Nothing AndAlso m Is Nothing Then remplit(f)
                                              Dim bouton = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = reponse)
+                                             ' Mono's file dialogs answer OK through their Open or Save button.
+                                             If bouton Is Nothing AndAlso reponse = DialogResult.OK Then bouton = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
                                              If bouton IsNot Nothing Then bouton.PerformClick() Else f.DialogResult = reponse
                                          End Sub)
                             Catch
