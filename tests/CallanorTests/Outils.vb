@@ -41,34 +41,9 @@ Public Module Outils
         Return Champ(Champ(projet, Nothing, "Forms"), nom)
     End Function
 
-    Private porteur As Form
-
-    ''' <summary>
-    ''' Runs action on one thread kept for every window of the tests, with its message loop, as the
-    ''' program's own thread would.
-    ''' </summary>
+    ''' <summary>Runs action where the windows of the tests live (the test's own thread).</summary>
     Public Sub SurUI(action As Action)
-        If porteur Is Nothing Then
-            Dim pret As New ManualResetEvent(False)
-            Dim ui As New Thread(Sub()
-                                     porteur = New Form
-                                     Dim h = porteur.Handle
-                                     pret.Set()
-                                     Application.Run()
-                                 End Sub) With {.IsBackground = True}
-            ui.SetApartmentState(ApartmentState.STA)
-            ui.Start()
-            pret.WaitOne()
-        End If
-        Dim erreur As Exception = Nothing
-        porteur.Invoke(Sub()
-                           Try
-                               action()
-                           Catch ex As Exception
-                               erreur = ex
-                           End Try
-                       End Sub)
-        If erreur IsNot Nothing Then Throw New Exception(erreur.Message, erreur)
+        action()
     End Sub
 
     ''' <summary>The editor's main window, shown and loaded once.</summary>
@@ -98,19 +73,33 @@ Public Module Outils
                 While Not fini
                     Thread.Sleep(100)
                     If fini Then Exit While
-                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                    Dim ouvertes As Form() = {}
+                    Try
+                        ouvertes = Application.OpenForms.Cast(Of Form).ToArray()
+                    Catch
+                    End Try
+                    For Each f As Form In ouvertes
                         If f.Modal AndAlso f.Visible Then
                             Try
-                                f.Invoke(Sub()
+                                ' BeginInvoke, then a bounded wait: a window that closes meanwhile must
+                                ' not hold this thread, nor be answered twice.
+                                Dim fait As New ManualResetEvent(False)
+                                f.BeginInvoke(Sub()
                                              ' Mono's message box draws its text itself and keeps it in a private field.
                                              Dim m = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                              textes.Add(f.Text & ": " & If(m Is Nothing, "", m.GetValue(f)))
-                                             If remplit IsNot Nothing AndAlso m Is Nothing Then remplit(f)
+                                             Try
+                                                 If remplit IsNot Nothing AndAlso m Is Nothing Then remplit(f)
+                                             Catch ex As Exception
+                                                 textes.Add("! " & ex.ToString())
+                                             End Try
                                              Dim bouton = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = reponse)
                                              ' Mono's file dialogs answer OK through their Open or Save button.
                                              If bouton Is Nothing AndAlso reponse = DialogResult.OK Then bouton = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
                                              If bouton IsNot Nothing Then bouton.PerformClick() Else f.DialogResult = reponse
+                                             fait.Set()
                                          End Sub)
+                                fait.WaitOne(5000)
                             Catch
                             End Try
                         End If
@@ -122,7 +111,7 @@ Public Module Outils
             SurUI(action)
         Finally
             fini = True
-            veilleur.Join()
+            veilleur.Join(10000)
         End Try
         Return textes
     End Function

@@ -1,0 +1,161 @@
+''' <summary>G1-G6: the graph tab, through its mouse events, context menu and toolbar.</summary>
+Public Class GrapheTests
+
+    Private Shared Function Ouvre() As Form
+        Dim f = Principale()
+        SurUI(Sub()
+                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
+                  AppelleSur(f, "LectureScript")
+                  AppelleSur(f, "RenduGraphe")
+              End Sub)
+        Return f
+    End Function
+
+    ''' <summary>Raises a mouse event of the graph page, as a click of the user would.</summary>
+    Private Shared Sub Souris(f As Form, evenement As String, x As Integer, y As Integer)
+        SurUI(Sub() AppelleSur(Champ(f, "TabGraphe"), "On" & evenement, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)))
+    End Sub
+
+    Private Shared Function Centre(f As Form, nom As String) As Drawing.Point
+        Dim s = CType(Champ(f, "Solides"), Array).Cast(Of Object).First(Function(x) x.nom = nom)
+        Return New Drawing.Point(s.xRender, s.yRender)
+    End Function
+
+    Private Shared Function MilieuArc(f As Form, i As Integer) As Drawing.Point
+        Dim l = Champ(f, "Liaisons")(i)
+        Dim a = (l.startangle + l.endangle) / 2
+        Return New Drawing.Point(CInt(l.xo + l.R * Math.Cos(a)), CInt(l.yo + l.R * Math.Sin(a)))
+    End Function
+
+    <Fact>
+    Public Sub G1_ArcsParallelesEtImageDeFond()
+        Dim f = Ouvre()
+        ' R1 (Piston-Bati) and H1 (Bati-Piston) join the same pair: separate arcs.
+        Dim l = Champ(f, "Liaisons")
+        Assert.Equal(0, l(2).n) : Assert.Equal(1, l(3).n)
+        Assert.NotEqual(MilieuArc(f, 2), MilieuArc(f, 3))
+        Dim m = MilieuArc(f, 1)
+        Assert.True(l(1).DistancePoint(m.X, m.Y) < 1)
+        Assert.True(l(1).DistancePoint(m.X + 40, m.Y + 40) > 5)
+        ' A background image in layout 2 (top left) is drawn under the graph.
+        Dim image = Temporaire(".png")
+        Using b As New Drawing.Bitmap(20, 20)
+            Using g = Drawing.Graphics.FromImage(b)
+                g.Clear(Drawing.Color.Yellow)
+            End Using
+            b.Save(image, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        SurUI(Sub()
+                  Dim d = Champ(f, "Doc_Prop")
+                  d.image_filename = image : d.image_layout = 2
+                  FixeChamp(f.GetType(), f, "Doc_Prop", d)
+                  AppelleSur(f, "AmorceDocument")
+                  AppelleSur(f, "RenduGraphe")
+              End Sub)
+        Assert.Equal(Drawing.Color.Yellow.ToArgb(), CType(Champ(f, "BackBuffer"), Drawing.Bitmap).GetPixel(2, 2).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub G2_CreerUnSolideOkPuisAnnuler()
+        Dim f = Ouvre()
+        Repond(DialogResult.OK, Sub() Clic(f, "CréerUnSolideToolStripMenuItem"),
+               Sub(d)
+                   Champ(d, "TextBox1").Text = "Pince"
+                   Champ(d, "CheckBox1").Checked = True
+                   CType(Champ(d, "DataSet1"), DataSet).Tables(0).Rows.Add("P9", "1", "2", "3")
+               End Sub)
+        Assert.Equal(4, Champ(f, "nbsolides"))
+        Assert.Equal("Pince", Champ(f, "Solides")(3).nom)
+        Assert.True(Champ(f, "Solides")(3).fixe)
+        Assert.Equal("Pince", Champ(f, "ListePointsLies").liste(1).nom_solide)
+        Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton4"))
+        Assert.Equal(4, Champ(f, "nbsolides"))
+        Assert.Null(Champ(f, "Solides")(4).nom)
+    End Sub
+
+    <Fact>
+    Public Sub G3_CreerDesLiaisons()
+        Dim f = Ouvre()
+        SurUI(Sub() Clic(f, "ToolStripButton6"))
+        Dim bati = Centre(f, "Bati"), bras = Centre(f, "Bras")
+        Souris(f, "MouseClick", bati.X, bati.Y)
+        ' The same solid clicked twice is ignored: no dialog opens.
+        Assert.Empty(Repond(DialogResult.Cancel, Sub() AppelleSur(Champ(f, "TabGraphe"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, bati.X, bati.Y, 0))))
+        Repond(DialogResult.OK, Sub() AppelleSur(Champ(f, "TabGraphe"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, bras.X, bras.Y, 0)),
+               Sub(d)
+                   Champ(d, "TextBox1").Text = "G9"
+                   Champ(d, "ComboType").SelectedIndex = 2
+                   Clic(d, "Button1")
+               End Sub)
+        Dim l = Champ(f, "Liaisons")(4)
+        Assert.Equal(5, Champ(f, "nbliaisons"))
+        Assert.Equal("G9", l.nom) : Assert.Equal(2, l.type)
+        ' Button1 swapped the two solids; the symbols take their colours.
+        Assert.Equal(1, l.s1) : Assert.Equal(0, l.s2)
+        Assert.Equal(Drawing.Color.FromArgb(255, 255, 0, 0), l.Symbole2D(0).Styles(1).pinceau.Color)
+        Assert.Equal(2, Champ(f, "Mode"))
+    End Sub
+
+    <Fact>
+    Public Sub G3_LiaisonDeTypeInconnu()
+        Dim f = Ouvre()
+        ' A joint of unknown type opens as "<Inconnue>" and stays 99.
+        Dim x As Object = Champ(f, "Liaisons")(0)
+        x.type = 99
+        Dim ok As Boolean
+        Repond(DialogResult.OK, Sub() ok = x.Edite(Champ(f, "Solides")))
+        Assert.True(ok)
+        Assert.Equal(99, x.type)
+    End Sub
+
+    <Fact>
+    Public Sub G4_SupprimerUnSolide()
+        Dim f = Ouvre()
+        SurUI(Sub() Clic(f, "SupprimerUnSolideToolStripMenuItem"))
+        Dim bras = Centre(f, "Bras")
+        Souris(f, "MouseClick", bras.X, bras.Y)
+        Assert.Equal(2, Champ(f, "nbsolides"))
+        ' P1 and G1 went with Bras; R1 and H1 still join Piston and Bati, now indexes 1 and 0.
+        Assert.Equal(2, Champ(f, "nbliaisons"))
+        Dim l = Champ(f, "Liaisons"), s = Champ(f, "Solides")
+        Assert.Equal("R1", l(0).nom)
+        Assert.Equal("Piston", s(l(0).s1).nom) : Assert.Equal("Bati", s(l(0).s2).nom)
+        Assert.Equal("Bati", s(l(1).s1).nom) : Assert.Equal("Piston", s(l(1).s2).nom)
+        Assert.Equal(0, Champ(f, "ListePointsLies").longueur)
+        Assert.Equal(0, Champ(f, "Mode"))
+    End Sub
+
+    <Fact>
+    Public Sub G5_SupprimerUneLiaison()
+        Dim f = Ouvre()
+        SurUI(Sub() Clic(f, "ToolStripButton7"))
+        Dim m = MilieuArc(f, 0)
+        Souris(f, "MouseClick", m.X, m.Y)
+        Assert.Equal(3, Champ(f, "nbliaisons"))
+        Assert.Equal("G1", Champ(f, "Liaisons")(0).nom)
+        ' Bras' traced line was tied to P1 (now gone) and G1 (now index 0).
+        Dim p = Champ(f, "Solides")(1).PointsSolide
+        Assert.Equal(-1, p(0).indexliaison) : Assert.Equal(0, p(1).indexliaison)
+    End Sub
+
+    <Fact>
+    Public Sub G6_DeplacerUnSolideEtQuitterLaPage()
+        Dim f = Ouvre()
+        Dim bati = Centre(f, "Bati")
+        Souris(f, "MouseDown", bati.X, bati.Y)
+        Assert.Equal(1, Champ(f, "Mode"))
+        Dim page As Control = Champ(f, "TabGraphe")
+        Souris(f, "MouseMove", page.Width \ 2, page.Height \ 2)
+        Souris(f, "MouseUp", page.Width \ 2, page.Height \ 2)
+        Assert.Equal(0, Champ(f, "Mode"))
+        Assert.Equal(50, Champ(f, "Solides")(0).x_diagram)
+        Dim copie = Temporaire(".xml")
+        SurUI(Sub() AppelleSur(f, "EnregistreFichier", copie))
+        Assert.Contains("NAME=""Bati"" X_DIAGRAM=""50"" Y_DIAGRAM=""50""", File.ReadAllText(copie))
+        ' Leaving the page cancels a mode in progress.
+        SurUI(Sub() Clic(f, "CréerDesLiaisonsToolStripMenuItem"))
+        SurUI(Sub() AppelleSur(page, "OnMouseLeave", EventArgs.Empty))
+        Assert.Equal(0, Champ(f, "Mode"))
+    End Sub
+
+End Class
