@@ -370,15 +370,19 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
+        ' The document stays bound to its own file, not to the temporary copy.
+        Dim nomDocument As String = Doc_Prop.filename
         EnregistreFichier(NomFichierTemp)
+        Doc_Prop.filename = nomDocument
+        ChangeNomFichierEntete()
 
         ' The executable path is not quoted: Process.Start takes it whole, spaces included.
         cmdl = Application.StartupPath
 
         'ajouter le separateur de chemin s'il n'est pas present
 
-        If cmdl.Chars(cmdl.Length - 1) <> "\" Then
-            cmdl = cmdl + "\"
+        If cmdl.Chars(cmdl.Length - 1) <> IO.Path.DirectorySeparatorChar Then
+            cmdl = cmdl + IO.Path.DirectorySeparatorChar
         End If
 
         cmdl = cmdl + lc
