@@ -123,4 +123,20 @@ Public Class ConvertisseurTests
         Assert.Equal("Bras", points.liste(0).nom_solide)
     End Sub
 
+    <Fact>
+    Public Sub SetDePiecesRemplaceLaPieceIntegree()
+        Dim sortie = NouveauDossier(), jeu = NouveauDossier()
+        File.WriteAllText(Path.Combine(jeu, "pivot_ext.ipt"), "PART" & vbLf & "WORKPOINT Centre 0 0 0 True" & vbLf & "WORKPOINT Accrochage9 0 0 3 True" & vbLf &
+                          "WORKAXIS X 0 0 0 1 0 0" & vbLf & "WORKAXIS Y 0 0 0 0 1 0" & vbLf & "WORKAXIS Z 0 0 0 0 0 1" & vbLf)
+        FixeChamp(Module1, Nothing, "fichierxml", Path.GetFullPath("data/schema.xml"))
+        FixeChamp(Module1, Nothing, "repdst", sortie)
+        FixeChamp(Module1, Nothing, "nomdst", "")
+        FixeChamp(Module1, Nothing, "Echelle", 1.0)
+        FixeChamp(Module1, Nothing, "ListePointsLies", Nothing)
+        FixeChamp(Module1, Nothing, "repsrc", jeu)
+        Repond(DialogResult.Yes, Sub() Appelle(Module1, Nothing, "Main"))
+        Assert.Contains("Accrochage9", File.ReadAllText(Path.Combine(sortie, "pivot_ext.ipt")))
+        Assert.DoesNotContain("Accrochage9", File.ReadAllText(Path.Combine(sortie, "pivot_int.ipt")))
+    End Sub
+
 End Class
