@@ -6,6 +6,13 @@ Public Class FichierTests
         Return Repond(DialogResult.OK, Sub() Clic(f, "OuvrirFichierXMLToolStripMenuItem1"))
     End Function
 
+    Private Shared Sub Lit(f As Form, fichier As String)
+        SurUI(Sub()
+                  FixeChamp(f.GetType(), f, "fichierxml", fichier)
+                  AppelleSur(f, "LectureScript")
+              End Sub)
+    End Sub
+
     <Fact>
     Public Sub E2_NouveauFichier()
         Dim f = Principale()
@@ -57,14 +64,14 @@ Public Class FichierTests
     <Fact>
     Public Sub E4_EnregistrerSousPuisEnregistrerEtRelire()
         Dim f = Principale()
-        Ouvre(f, Path.GetFullPath("data/schema.xml"))
+        Lit(f, Path.GetFullPath("data/schema.xml"))
         Dim avant = Resume_(f)
         Dim copie = Temporaire(".xml")
         CType(Champ(f, "SaveFileDialog1"), SaveFileDialog).FileName = copie
         Repond(DialogResult.OK, Sub() Clic(f, "ToolStripButton3"))
         Assert.Equal("Callanor : " & copie, f.Text)
         SurUI(Sub() Clic(f, "NouveauFichierToolStripMenuItem"))
-        Ouvre(f, copie)
+        Lit(f, copie)
         Assert.Equal(avant, Resume_(f))
         ' "Enregistrer" writes to the document's own file, without a dialog.
         Dim solides As Array = Champ(f, "Solides")
@@ -76,7 +83,7 @@ Public Class FichierTests
     <Fact>
     Public Sub E5_ProprietesDuDocument()
         Dim f = Principale()
-        Ouvre(f, Path.GetFullPath("data/schema.xml"))
+        Lit(f, Path.GetFullPath("data/schema.xml"))
         Dim image = Temporaire(".png")
         Using b As New Drawing.Bitmap(40, 30)
             b.Save(image, Drawing.Imaging.ImageFormat.Png)
@@ -140,8 +147,13 @@ Public Class FichierTests
             Threading.Thread.Sleep(100)
         Next
         Assert.EndsWith("aide.chm", File.ReadAllText(trace).Trim())
-        SurUI(Sub() Clic(f, "QuitterToolStripMenuItem"))
-        Assert.True(f.IsDisposed)
+        ' Quit, on a window of its own: the default one serves the other tests.
+        Dim autre As New EditeurCallanor.MainForm
+        SurUI(Sub()
+                  autre.Show()
+                  Clic(autre, "QuitterToolStripMenuItem")
+              End Sub)
+        Assert.True(autre.IsDisposed)
     End Sub
 
 End Class

@@ -52,13 +52,21 @@ Public Module Outils
         SurUI(Sub()
                   f = Forme("MainForm")
                   If Not f.Visible Then f.Show()
+                  ' What the previous test's windows left queued is handled first.
+                  Application.DoEvents()
               End Sub)
         Return f
     End Function
 
     Public Sub Clic(cible As Object, nom As String)
         Dim c = Champ(cible, nom)
-        If TypeOf c Is ToolStripItem Then CType(c, ToolStripItem).PerformClick() Else CType(c, Button).PerformClick()
+        If TypeOf c Is ToolStripItem Then
+            CType(c, ToolStripItem).PerformClick()
+        ElseIf TypeOf c Is Button Then
+            CType(c, Button).PerformClick()
+        Else
+            AppelleSur(c, "OnClick", EventArgs.Empty)
+        End If
     End Sub
 
     ''' <summary>

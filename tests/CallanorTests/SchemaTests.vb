@@ -1,0 +1,142 @@
+''' <summary>S1-S6: the 2D schema tab, through its menus, tools and mouse events.</summary>
+Public Class SchemaTests
+
+    Private Shared Function Ouvre() As Form
+        Dim f = Principale()
+        SurUI(Sub()
+                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
+                  AppelleSur(f, "LectureScript")
+                  ' The whole schema lies 50 px right and 100 px down of its origin.
+                  FixeChamp(f.GetType(), f, "EchSchema2D", 1.0F)
+                  FixeChamp(f.GetType(), f, "OxSchema", -50.0F)
+                  FixeChamp(f.GetType(), f, "OySchema", -100.0F)
+                  FixeChamp(f.GetType(), f, "PlanSchema", 0)
+                  AppelleSur(f, "rafraichissement")
+              End Sub)
+        Return f
+    End Function
+
+    Private Shared Sub Souris(f As Form, evenement As String, p As Drawing.Point)
+        SurUI(Sub() AppelleSur(Champ(f, "TabPageSchema2D"), "On" & evenement, New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)))
+    End Sub
+
+    ''' <summary>Where joint i's attachment point j is drawn on the page.</summary>
+    Private Shared Function Accroche(f As Form, i As Integer, j As Integer) As Drawing.Point
+        Dim l = Champ(f, "Liaisons")(i)
+        Dim s = l.Symbole2D(l.IndexSymboleAffiche)
+        Dim p = s.Points2DFinal(s.pointaccroche(j).index)
+        Return New Drawing.Point(CInt(p.x), CInt(p.y))
+    End Function
+
+    Private Shared Function Ecran(f As Form, o As Object) As Drawing.Point
+        Dim args As Object() = {o, 0, 0}
+        f.GetType().GetMethod("ConvertXYZ_XY", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, args)
+        Return New Drawing.Point(args(1), args(2))
+    End Function
+
+    <Fact>
+    Public Sub S1_PlanZoomTranslationEtCentrage()
+        Dim f = Ouvre()
+        SurUI(Sub() Clic(f, "PlanYZToolStripMenuItem"))
+        Assert.Equal(1, Champ(f, "PlanSchema"))
+        Assert.Equal("Plan YZ", Champ(f, "ToolStripStatusLabel2").Text)
+        Assert.True(Champ(f, "imageyz").Visible) : Assert.False(Champ(f, "imagexy").Visible)
+        SurUI(Sub() Clic(f, "PlanXYToolStripMenuItem"))
+        SurUI(Sub() Clic(f, "ZoomToolStripMenuItem1"))
+        Assert.Equal(1.1F, Champ(f, "EchSchema2D"), 4)
+        ' Pan: the drawing follows the mouse.
+        SurUI(Sub() Clic(f, "DéplacerToolStripMenuItem"))
+        Souris(f, "MouseDown", New Drawing.Point(10, 10))
+        Souris(f, "MouseMove", New Drawing.Point(30, 40))
+        Souris(f, "MouseUp", New Drawing.Point(30, 40))
+        Assert.Equal(-70.0F, Champ(f, "OxSchema")) : Assert.Equal(-130.0F, Champ(f, "OySchema"))
+        ' Auto-centrage: same zoom, the schema's middle at the page's middle.
+        SurUI(Sub() Clic(f, "AutocentrageToolStripMenuItem"))
+        Assert.Equal(1.1F, Champ(f, "EchSchema2D"), 4)
+        Dim page As Control = Champ(f, "TabPageSchema2D")
+        Dim g = Ecran(f, Champ(f, "Liaisons")(0).o), d = Ecran(f, Champ(f, "Liaisons")(3).o)
+        Assert.InRange((g.X + d.X) / 2, page.Width / 2 - 10, page.Width / 2 + 10)
+        ' Zoom auto fits it in the page.
+        SurUI(Sub() Clic(f, "AutomatiqueToolStripMenuItem"))
+        g = Ecran(f, Champ(f, "Liaisons")(0).o) : d = Ecran(f, Champ(f, "Liaisons")(3).o)
+        Assert.InRange(g.X, 0, page.Width) : Assert.InRange(d.X, 0, page.Width)
+        Assert.True(d.X - g.X > 300)
+    End Sub
+
+    <Fact>
+    Public Sub S2_PoserUneLiaison()
+        Dim f = Ouvre()
+        SurUI(Sub() Clic(f, "PictureBox2"))
+        Assert.Equal(102, Champ(f, "SchemaMode"))
+        Dim p As New Drawing.Point(250, 300)
+        Souris(f, "MouseMove", p)
+        Souris(f, "MouseClick", p)
+        Assert.Equal(5, Champ(f, "nbliaisons"))
+        Assert.Equal(5, Champ(f, "nbsolides"))
+        Dim l = Champ(f, "Liaisons")(4)
+        Assert.Equal(1, l.type)
+        Assert.Equal("~tmp solide 3", Champ(f, "Solides")(l.s1).nom)
+        ' What is drawn lies under the mouse.
+        Assert.Equal(p, Ecran(f, l.o))
+        ' Escape disarms the tool.
+        SurUI(Sub() AppelleSur(f, "OnKeyDown", New KeyEventArgs(Keys.Escape)))
+        Assert.Equal(0, Champ(f, "SchemaMode"))
+    End Sub
+
+    <Fact>
+    Public Sub S3_S4_S5_TournerEffacerDeplacer()
+        Dim f = Ouvre()
+        ' S5: a press on G1 in the idle mode moves it with the mouse, and the traced point tied to it.
+        Dim g1 = Ecran(f, Champ(f, "Liaisons")(1).o)
+        Souris(f, "MouseDown", g1)
+        Assert.Equal(2, Champ(f, "SchemaMode"))
+        Dim cible As New Drawing.Point(g1.X + 40, g1.Y + 30)
+        Souris(f, "MouseMove", cible)
+        Souris(f, "MouseUp", cible)
+        Assert.Equal(0, Champ(f, "SchemaMode"))
+        Assert.Equal(cible, Ecran(f, Champ(f, "Liaisons")(1).o))
+        Assert.Equal(140.0, Champ(f, "Solides")(1).PointsSolide(1).point.x)
+        ' S3: "Change axe", then a click on G1 turns its axes.
+        SurUI(Sub() Clic(f, "ToolStripMenuItem4"))
+        Souris(f, "MouseClick", cible)
+        Assert.Equal(1.0, Champ(f, "Liaisons")(1).v1.y)
+        Assert.Equal(0, Champ(f, "SchemaMode"))
+        ' S4: "Effacer", then a click on G1.
+        SurUI(Sub() Clic(f, "ToolStripMenuItem3"))
+        Souris(f, "MouseClick", Ecran(f, Champ(f, "Liaisons")(1).o))
+        Assert.Equal(3, Champ(f, "nbliaisons"))
+        Assert.Equal("R1", Champ(f, "Liaisons")(1).nom)
+    End Sub
+
+    <Fact>
+    Public Sub S6_TracerEtFusionner()
+        Dim f = Ouvre()
+        SurUI(Sub() Clic(f, "Button2"))
+        Assert.Equal(4, Champ(f, "SchemaMode"))
+        ' G1's side 2 to R1's side 1: both Piston, no question.
+        Souris(f, "MouseClick", Accroche(f, 1, 2) + New Drawing.Size(3, 2))
+        Souris(f, "MouseClick", Accroche(f, 2, 0))
+        Dim piston = Champ(f, "Solides")(2).PointsSolide
+        Assert.Equal(4, piston.Length)
+        Assert.Equal(1, piston(2).indexliaison) : Assert.Equal(2, piston(2).indexpacc)
+        Assert.Equal(2, piston(3).indexliaison)
+        ' P1's side 2 (Bras) to H1's side 1 (Bati): two solids, CEC 1 (Bras) is kept.
+        Dim textes = Repond(DialogResult.OK, Sub()
+                                                 AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 0, 1).X, Accroche(f, 0, 1).Y, 0))
+                                                 AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 3, 0).X, Accroche(f, 3, 0).Y, 0))
+                                             End Sub)
+        Assert.Single(textes)
+        Assert.Equal(2, Champ(f, "nbsolides"))
+        Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")
+        Assert.Equal("Bras", s(0).nom)
+        Assert.Equal({"Bras", "Bras", "Piston", "Bras"}, Enumerable.Range(0, 4).Select(Function(i) CStr(s(l(i).s1).nom)).ToArray())
+        Assert.Equal(4, s(0).PointsSolide.Length)
+        ' Ortho: the second click is brought onto the first one's horizontal.
+        SurUI(Sub() Champ(f, "CheckBoxOrtho").Checked = True)
+        Souris(f, "MouseClick", New Drawing.Point(400, 400))
+        Souris(f, "MouseClick", New Drawing.Point(480, 410))
+        Assert.Equal(4, s(0).PointsSolide.Length)
+        SurUI(Sub() Champ(f, "CheckBoxOrtho").Checked = False)
+    End Sub
+
+End Class
