@@ -329,6 +329,14 @@ Partial Public Class MainForm
 
         Next
 
+        ' As at the end of LectureScript: symbols and colours for the schema, then both views.
+        For i = 0 To nbliaisons - 1
+            Liaisons(i).InitSymbole()
+            Liaisons(i).InitCouleursSymb(Solides)
+        Next
+        RenduGraphe()
+        rafraichissement()
+
 
     End Sub
 
