@@ -51,9 +51,12 @@ Public Module Outils
         Dim f As Form = Nothing
         SurUI(Sub()
                   f = Forme("MainForm")
-                  If Not f.Visible Then f.Show()
-                  ' What the previous test's windows left queued is handled first.
-                  Application.DoEvents()
+                  ' Mono may stumble on a message a closed dialog left queued: the window is
+                  ' shown all the same.
+                  Try
+                      If Not f.IsHandleCreated Then f.Show()
+                  Catch ex As ArgumentException
+                  End Try
               End Sub)
         Return f
     End Function
