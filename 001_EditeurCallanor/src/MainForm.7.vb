@@ -218,7 +218,7 @@ Partial Public Class MainForm
     End Sub
 
     'Convertit une coord 3D XYZ en coord 2D XY en fonction du plan d'affichage
-    Private Sub ConvertXYZ_XY(ByVal xyz As coord, ByRef xe As Integer, ByRef ye As Integer)
+    Friend Sub ConvertXYZ_XY(ByVal xyz As coord, ByRef xe As Integer, ByRef ye As Integer)
         ' Same plane-to-axis mapping as ConvertXY_XYZ. In plane 1 the screen x is z.
         Select Case PlanSchema
             Case 0

@@ -4,8 +4,98 @@ Imports System.Drawing.Drawing2D
 
 Public Class emf
 
+    ''' <summary>
+    ''' Copie le schéma 2D affiché dans le presse-papiers en métafichier amélioré : l'en-tête, puis
+    ''' les traits et cercles des symboles et les traits des solides, et l'enregistrement de fin.
+    ''' </summary>
     Public Shared Sub Copier_Schema_EMF()
+        Dim f As MainForm = MainForm
+        Dim corps As New IO.MemoryStream, w As New IO.BinaryWriter(corps)
+        Dim nb As UInteger = 0
+        Dim bornes As RECTL
+        Dim vide As Boolean = True
+        Dim trait = Sub(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+                        Dim m As EMRLINETO, l As EMRLINETO
+                        m.emr.itype = 27 : m.emr.nsize = 16 : m.ptl.x = x1 : m.ptl.y = y1
+                        l.emr.itype = 54 : l.emr.nsize = 16 : l.ptl.x = x2 : l.ptl.y = y2
+                        For Each r In {m, l}
+                            w.Write(r.emr.itype) : w.Write(r.emr.nsize) : w.Write(CInt(r.ptl.x)) : w.Write(CInt(r.ptl.y))
+                        Next
+                        nb += 2UI
+                        Etend(bornes, vide, x1, y1) : Etend(bornes, vide, x2, y2)
+                    End Sub
+        ' Les positions à l'écran sont celles du dernier tracé.
+        f.rafraichissement()
+        For i = 0 To f.nbliaisons - 1
+            If f.Liaisons(i).type = 99 Then Continue For
+            Dim s = f.Liaisons(i).Symbole2D(f.Liaisons(i).IndexSymboleAffiche)
+            For c = 0 To s.NbLayers - 1
+                For k = 0 To s.NbShapes(c) - 1
+                    Dim p = s.Points2DFinal(s.Couches(c, k).offset(0))
+                    Select Case s.Couches(c, k).type
+                        Case Symbole2D.shapetypes.ligne
+                            Dim q = s.Points2DFinal(s.Couches(c, k).offset(1))
+                            trait(CInt(p.x), CInt(p.y), CInt(q.x), CInt(q.y))
+                        Case Symbole2D.shapetypes.cercle
+                            Dim q = s.Points2DFinal(s.Couches(c, k).offset(1))
+                            Dim rayon = CInt(Trigo.Distance(p.x, p.y, q.x, q.y))
+                            Dim e As EMRELLIPSE
+                            e.emr.itype = 42 : e.emr.nsize = 24
+                            e.rclbox.left = CInt(p.x) - rayon : e.rclbox.top = CInt(p.y) - rayon
+                            e.rclbox.right = CInt(p.x) + rayon : e.rclbox.bottom = CInt(p.y) + rayon
+                            w.Write(e.emr.itype) : w.Write(e.emr.nsize)
+                            w.Write(CInt(e.rclbox.left)) : w.Write(CInt(e.rclbox.top)) : w.Write(CInt(e.rclbox.right)) : w.Write(CInt(e.rclbox.bottom))
+                            nb += 1UI
+                            Etend(bornes, vide, CInt(e.rclbox.left), CInt(e.rclbox.top)) : Etend(bornes, vide, CInt(e.rclbox.right), CInt(e.rclbox.bottom))
+                    End Select
+                Next
+            Next
+        Next
+        For i = 0 To f.nbsolides - 1
+            If f.Solides(i).PointsSolide Is Nothing Then Continue For
+            For j = 0 To UBound(f.Solides(i).PointsSolide) - 1 Step 2
+                Dim x1, y1, x2, y2 As Integer
+                f.ConvertXYZ_XY(f.Solides(i).PointsSolide(j).point, x1, y1)
+                f.ConvertXYZ_XY(f.Solides(i).PointsSolide(j + 1).point, x2, y2)
+                trait(x1, y1, x2, y2)
+            Next
+        Next
 
+        ' En-tête (88 octets) et enregistrement de fin (20 octets) autour des figures.
+        Dim h As ENHMETAHEADER
+        h.emr.itype = 1 : h.emr.nsize = 88
+        h.rclBounds = bornes
+        h.rclFrame.left = bornes.left * 2540 \ 96 : h.rclFrame.top = bornes.top * 2540 \ 96
+        h.rclFrame.right = bornes.right * 2540 \ 96 : h.rclFrame.bottom = bornes.bottom * 2540 \ 96
+        h.dSignature = &H464D4520UI
+        h.nVersion = &H10000UI
+        h.nBytes = CUInt(88 + corps.Length + 20)
+        h.nRecords = nb + 2UI
+        h.nHandles = 1
+        Dim sortie As New IO.MemoryStream, b As New IO.BinaryWriter(sortie)
+        b.Write(h.emr.itype) : b.Write(h.emr.nsize)
+        For Each r In {h.rclBounds, h.rclFrame}
+            b.Write(CInt(r.left)) : b.Write(CInt(r.top)) : b.Write(CInt(r.right)) : b.Write(CInt(r.bottom))
+        Next
+        b.Write(h.dSignature) : b.Write(h.nVersion) : b.Write(h.nBytes) : b.Write(h.nRecords)
+        b.Write(CUShort(h.nHandles)) : b.Write(CUShort(h.sReserved))
+        b.Write(h.nDescription) : b.Write(h.offDescription) : b.Write(h.nPalEntries)
+        ' szlDevice (pixels) and szlMillimeters of the reference device, 96 dpi.
+        b.Write(f.TabPageSchema2D.Width) : b.Write(f.TabPageSchema2D.Height)
+        b.Write(f.TabPageSchema2D.Width * 254 \ 960) : b.Write(f.TabPageSchema2D.Height * 254 \ 960)
+        b.Write(corps.ToArray())
+        b.Write(14UI) : b.Write(20UI) : b.Write(0UI) : b.Write(16UI) : b.Write(20UI)
+        Clipboard.SetData(DataFormats.EnhancedMetafile, New IO.MemoryStream(sortie.ToArray()))
+    End Sub
+
+    Private Shared Sub Etend(ByRef r As RECTL, ByRef vide As Boolean, ByVal x As Integer, ByVal y As Integer)
+        If vide Then
+            r.left = x : r.right = x : r.top = y : r.bottom = y
+            vide = False
+        Else
+            r.left = Math.Min(r.left, x) : r.right = Math.Max(r.right, x)
+            r.top = Math.Min(r.top, y) : r.bottom = Math.Max(r.bottom, y)
+        End If
     End Sub
 
 #Region "Types liste"
