@@ -32,7 +32,7 @@ Public Class FichierTests
         ' Cancel changes nothing; a file of another format gets the code's message.
         Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton1"))
         Assert.Equal(4, Champ(f, "nbliaisons"))
-        Dim textes = Ouvre(f, Path.GetFullPath("data/autre.xml"))
+        Dim textes = Repond(DialogResult.OK, Sub() Lit(f, Path.GetFullPath("data/autre.xml")))
         Assert.Contains(textes, Function(t) t.Contains("n'est pas compatible"))
         Assert.Equal(4, Champ(f, "nbliaisons"))
     End Sub
