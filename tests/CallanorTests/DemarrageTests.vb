@@ -18,9 +18,7 @@ Public Class DemarrageTests
 
     <Fact>
     Public Sub LectureScript_FormatIncompatibleLaisseLeDocument()
-        Dim f = Principale()
-        FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
-        AppelleSur(f, "LectureScript")
+        Dim f = Ouvert()
         FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/autre.xml"))
         Dim textes = Repond(DialogResult.OK, Sub() AppelleSur(f, "LectureScript"))
         Assert.Contains(textes, Function(t) t.Contains("Ce fichier a un format qui n'est pas compatible avec cette version de Callanor."))
@@ -29,9 +27,7 @@ Public Class DemarrageTests
 
     <Fact>
     Public Sub LectureScript_SectionsTeteGrapheEtPointsLies()
-        Dim f = Principale()
-        FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
-        AppelleSur(f, "LectureScript")
+        Dim f = Ouvert()
         Dim doc = Champ(f, "Doc_Prop")
         Assert.Equal("Bras de robot", doc.titre) : Assert.Equal("Anne", doc.auteur) : Assert.Equal("bras.iam", doc.Decade_Datas.fichier_cao)
         Dim solides = Champ(f, "Solides")

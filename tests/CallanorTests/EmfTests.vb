@@ -3,11 +3,9 @@ Public Class EmfTests
 
     <Fact>
     Public Sub S7_CopierLeSchemaEnMetafichier()
-        Dim f = Principale()
+        Dim f = Ouvert()
         Dim donnees As Object = Nothing
         SurUI(Sub()
-                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
-                  AppelleSur(f, "LectureScript")
                   FixeChamp(f.GetType(), f, "EchSchema2D", 1.0F)
                   FixeChamp(f.GetType(), f, "OxSchema", -50.0F)
                   FixeChamp(f.GetType(), f, "OySchema", -100.0F)

@@ -6,13 +6,6 @@ Public Class FichierTests
         Return Repond(DialogResult.OK, Sub() Clic(f, "OuvrirFichierXMLToolStripMenuItem1"))
     End Function
 
-    Private Shared Sub Lit(f As Form, fichier As String)
-        SurUI(Sub()
-                  FixeChamp(f.GetType(), f, "fichierxml", fichier)
-                  AppelleSur(f, "LectureScript")
-              End Sub)
-    End Sub
-
     <Fact>
     Public Sub E2_NouveauFichier()
         Dim f = Principale()
@@ -32,7 +25,7 @@ Public Class FichierTests
         ' Cancel changes nothing; a file of another format gets the code's message.
         Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton1"))
         Assert.Equal(4, Champ(f, "nbliaisons"))
-        Dim textes = Repond(DialogResult.OK, Sub() Lit(f, Path.GetFullPath("data/autre.xml")))
+        Dim textes = Repond(DialogResult.OK, Sub() Ouvert("data/autre.xml"))
         Assert.Contains(textes, Function(t) t.Contains("n'est pas compatible"))
         Assert.Equal(4, Champ(f, "nbliaisons"))
     End Sub
@@ -64,14 +57,14 @@ Public Class FichierTests
     <Fact>
     Public Sub E4_EnregistrerSousPuisEnregistrerEtRelire()
         Dim f = Principale()
-        Lit(f, Path.GetFullPath("data/schema.xml"))
+        Ouvert()
         Dim avant = Resume_(f)
         Dim copie = Temporaire(".xml")
         CType(Champ(f, "SaveFileDialog1"), SaveFileDialog).FileName = copie
         Repond(DialogResult.OK, Sub() Clic(f, "ToolStripButton3"))
         Assert.Equal("Callanor : " & copie, f.Text)
         SurUI(Sub() Clic(f, "NouveauFichierToolStripMenuItem"))
-        Lit(f, copie)
+        Ouvert(copie)
         Assert.Equal(avant, Resume_(f))
         ' "Enregistrer" writes to the document's own file, without a dialog.
         Dim solides As Array = Champ(f, "Solides")
@@ -83,7 +76,7 @@ Public Class FichierTests
     <Fact>
     Public Sub E5_ProprietesDuDocument()
         Dim f = Principale()
-        Lit(f, Path.GetFullPath("data/schema.xml"))
+        Ouvert()
         Dim image = Temporaire(".png")
         Using b As New Drawing.Bitmap(40, 30)
             b.Save(image, Drawing.Imaging.ImageFormat.Png)

@@ -2,12 +2,8 @@
 Public Class GrapheTests
 
     Private Shared Function Ouvre() As Form
-        Dim f = Principale()
-        SurUI(Sub()
-                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
-                  AppelleSur(f, "LectureScript")
-                  AppelleSur(f, "RenduGraphe")
-              End Sub)
+        Dim f = Ouvert()
+        SurUI(Sub() AppelleSur(f, "RenduGraphe"))
         Return f
     End Function
 

@@ -61,6 +61,16 @@ Public Module Outils
         Return f
     End Function
 
+    ''' <summary>The main window with a script read, as LectureScript reads it.</summary>
+    Public Function Ouvert(Optional fichier As String = "data/schema.xml") As Form
+        Dim f = Principale()
+        SurUI(Sub()
+                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath(fichier))
+                  AppelleSur(f, "LectureScript")
+              End Sub)
+        Return f
+    End Function
+
     Public Sub Clic(cible As Object, nom As String)
         Dim c = Champ(cible, nom)
         If TypeOf c Is ToolStripItem Then

@@ -3,11 +3,7 @@ Public Class ProductionTests
 
     <Fact>
     Public Sub P2_CreerLaMaquetteAvecLesAssistants()
-        Dim f = Principale()
-        SurUI(Sub()
-                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
-                  AppelleSur(f, "LectureScript")
-              End Sub)
+        Dim f = Ouvert()
         Dim sortie = Temporaire("")
         Directory.CreateDirectory(sortie)
         ' The helpers are started from the program's folder, the test host's here.

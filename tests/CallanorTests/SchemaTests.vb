@@ -2,10 +2,8 @@
 Public Class SchemaTests
 
     Private Shared Function Ouvre() As Form
-        Dim f = Principale()
+        Dim f = Ouvert()
         SurUI(Sub()
-                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
-                  AppelleSur(f, "LectureScript")
                   ' The whole schema lies 50 px right and 100 px down of its origin.
                   FixeChamp(f.GetType(), f, "EchSchema2D", 1.0F)
                   FixeChamp(f.GetType(), f, "OxSchema", -50.0F)

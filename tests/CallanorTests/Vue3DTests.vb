@@ -5,11 +5,7 @@ Public Class Vue3DTests
 
     <Fact>
     Public Sub V1_VueOuverteManipuleePuisFermee()
-        Dim f = Principale()
-        SurUI(Sub()
-                  FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
-                  AppelleSur(f, "LectureScript")
-              End Sub)
+        Dim f = Ouvert()
         Dim nombre As Integer, sommet As Object = Nothing, angle As Single, etat As Integer, titre As String = ""
         Dim veilleur As New Thread(
             Sub()
