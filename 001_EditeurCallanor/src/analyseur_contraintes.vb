@@ -174,7 +174,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
         End If
         If numentitectrte = 1 Then
             ' EntityParams is in metres. Multiplying by 1000 and storing in a Long keeps whole
-            ' millimetres. For example, 0.0123 becomes 12, which is read back as 0.012.
+            ' millimetres. For example, 0.0123 becomes 12.
             listeddl(indexctrte).x = swEntityParams(0) * 1000
             listeddl(indexctrte).y = swEntityParams(1) * 1000
             listeddl(indexctrte).z = swEntityParams(2) * 1000
@@ -749,10 +749,10 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     End If
                 Next
                 MainForm.Liaisons(i - 1).type = listeddl(i).type
-                ' Dividing by 1000 turns millimetres back into metres.
-                MainForm.Liaisons(i - 1).o.x = listeddl(i).x / 1000
-                MainForm.Liaisons(i - 1).o.y = listeddl(i).y / 1000
-                MainForm.Liaisons(i - 1).o.z = listeddl(i).z / 1000
+                ' Millimetres, as the editor holds joint origins (LectureScript, EnregistreFichier).
+                MainForm.Liaisons(i - 1).o.x = listeddl(i).x
+                MainForm.Liaisons(i - 1).o.y = listeddl(i).y
+                MainForm.Liaisons(i - 1).o.z = listeddl(i).z
                 MainForm.Liaisons(i - 1).v1.x = listeddl(i).axe.x
                 MainForm.Liaisons(i - 1).v1.y = listeddl(i).axe.y
                 MainForm.Liaisons(i - 1).v1.z = listeddl(i).axe.z

@@ -15,6 +15,8 @@ Public Class ImportTests
             Assert.Equal("Bati-1", s(l.s1).nom) : Assert.Equal("Bras-1", s(l.s2).nom)
             Assert.NotEqual(99, l.type)
             Assert.Equal(1.0, l.v1.z)
+            ' Origins in millimetres, as a file opened gives them: the cylinders at (10, 20).
+            Assert.Equal(10.0, l.o.x) : Assert.Equal(20.0, l.o.y)
             ' Ready for the schema, as a file opened.
             Assert.True(l.Symbole2D(0).Points2D.Length > 1)
         Finally
