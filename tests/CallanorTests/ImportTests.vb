@@ -27,4 +27,24 @@ Public Class ImportTests
         Assert.Equal(0, Champ(f, "nbliaisons"))
     End Sub
 
+    <Fact>
+    Public Sub ReglesDeClassement_TypesNomsEtCouleurs()
+        Dim f = Principale()
+        Environment.SetEnvironmentVariable("CALLANOR_SW_ASSEMBLY", Path.GetFullPath("data/assemblage_regles.txt"))
+        Try
+            Repond(DialogResult.OK, Sub() Clic(f, "RécupérerLaMaquetteOuverteToolStripMenuItem"))
+        Finally
+            Environment.SetEnvironmentVariable("CALLANOR_SW_ASSEMBLY", Nothing)
+        End Try
+        Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")
+        ' Mates in the order searched; the suppressed one is left out.
+        Assert.Equal(4, Champ(f, "nbliaisons"))
+        ' Line-line: pivot glissant; cylinder-point: linéaire annulaire; sphere-sphere: rotule; plane-plane: appui plan.
+        Assert.Equal({4, 9, 6, 7}, Enumerable.Range(0, 4).Select(Function(i) CInt(l(i).type)).ToArray())
+        ' A sub-component counts as its top-level part and takes its parent's colour; names keep their spaces.
+        Assert.Equal({"A", "B", "Sous", "Bras 2", "C"}, Enumerable.Range(0, 5).Select(Function(i) CStr(s(i).nom)).ToArray())
+        Assert.Equal(255, CInt(s(2).b)) : Assert.Equal(0, CInt(s(2).r))
+        Assert.Equal("Sous", s(l(1).s1).nom) : Assert.Equal("Bras 2", s(l(1).s2).nom)
+    End Sub
+
 End Class
