@@ -44,7 +44,7 @@ Public Class emf
                             e.rclbox.left = CInt(p.x) - rayon : e.rclbox.top = CInt(p.y) - rayon
                             e.rclbox.right = CInt(p.x) + rayon : e.rclbox.bottom = CInt(p.y) + rayon
                             w.Write(e.emr.itype) : w.Write(e.emr.nsize)
-                            w.Write(CInt(e.rclbox.left)) : w.Write(CInt(e.rclbox.top)) : w.Write(CInt(e.rclbox.right)) : w.Write(CInt(e.rclbox.bottom))
+                            Ecrit(w, e.rclbox)
                             nb += 1UI
                             Etend(bornes, vide, CInt(e.rclbox.left), CInt(e.rclbox.top)) : Etend(bornes, vide, CInt(e.rclbox.right), CInt(e.rclbox.bottom))
                     End Select
@@ -74,9 +74,8 @@ Public Class emf
         h.nHandles = 1
         Dim sortie As New IO.MemoryStream, b As New IO.BinaryWriter(sortie)
         b.Write(h.emr.itype) : b.Write(h.emr.nsize)
-        For Each r In {h.rclBounds, h.rclFrame}
-            b.Write(CInt(r.left)) : b.Write(CInt(r.top)) : b.Write(CInt(r.right)) : b.Write(CInt(r.bottom))
-        Next
+        Ecrit(b, h.rclBounds)
+        Ecrit(b, h.rclFrame)
         b.Write(h.dSignature) : b.Write(h.nVersion) : b.Write(h.nBytes) : b.Write(h.nRecords)
         b.Write(CUShort(h.nHandles)) : b.Write(CUShort(h.sReserved))
         b.Write(h.nDescription) : b.Write(h.offDescription) : b.Write(h.nPalEntries)
@@ -86,6 +85,11 @@ Public Class emf
         b.Write(corps.ToArray())
         b.Write(14UI) : b.Write(20UI) : b.Write(0UI) : b.Write(16UI) : b.Write(20UI)
         Clipboard.SetData(DataFormats.EnhancedMetafile, New IO.MemoryStream(sortie.ToArray()))
+    End Sub
+
+    ''' <summary>A RECTL as the file holds it: four 32-bit values.</summary>
+    Private Shared Sub Ecrit(ByVal w As IO.BinaryWriter, ByVal r As RECTL)
+        w.Write(CInt(r.left)) : w.Write(CInt(r.top)) : w.Write(CInt(r.right)) : w.Write(CInt(r.bottom))
     End Sub
 
     Private Shared Sub Etend(ByRef r As RECTL, ByRef vide As Boolean, ByVal x As Integer, ByVal y As Integer)

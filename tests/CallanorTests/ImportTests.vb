@@ -1,28 +1,33 @@
 ''' <summary>I1: "Récupérer la maquette ouverte", through the SolidWorks stand-in.</summary>
 Public Class ImportTests
 
-    <Fact>
-    Public Sub I1_ImporteLAssemblageOuvertPuisAucun()
-        Dim f = Principale()
-        Environment.SetEnvironmentVariable("CALLANOR_SW_ASSEMBLY", Path.GetFullPath("data/assemblage.txt"))
+    ''' <summary>Uses the menu while the described assembly is open (Nothing: none is).</summary>
+    Private Shared Function Importe(f As Form, assemblage As String) As List(Of String)
+        Environment.SetEnvironmentVariable("CALLANOR_SW_ASSEMBLY", If(assemblage Is Nothing, Nothing, Path.GetFullPath(assemblage)))
         Try
-            Repond(DialogResult.OK, Sub() Clic(f, "RécupérerLaMaquetteOuverteToolStripMenuItem"))
-            Assert.Equal(2, Champ(f, "nbsolides"))
-            Assert.Equal(1, Champ(f, "nbliaisons"))
-            Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")(0)
-            Assert.Equal("Bati-1", s(0).nom) : Assert.True(s(0).fixe)
-            Assert.Equal(255, CInt(s(1).r)) : Assert.Equal(0, CInt(s(1).g))
-            Assert.Equal("Bati-1", s(l.s1).nom) : Assert.Equal("Bras-1", s(l.s2).nom)
-            Assert.NotEqual(99, l.type)
-            Assert.Equal(1.0, l.v1.z)
-            ' Origins in millimetres, as a file opened gives them: the cylinders at (10, 20).
-            Assert.Equal(10.0, l.o.x) : Assert.Equal(20.0, l.o.y)
-            ' Ready for the schema, as a file opened.
-            Assert.True(l.Symbole2D(0).Points2D.Length > 1)
+            Return Repond(DialogResult.OK, Sub() Clic(f, "RécupérerLaMaquetteOuverteToolStripMenuItem"))
         Finally
             Environment.SetEnvironmentVariable("CALLANOR_SW_ASSEMBLY", Nothing)
         End Try
-        Dim textes = Repond(DialogResult.OK, Sub() Clic(f, "RécupérerLaMaquetteOuverteToolStripMenuItem"))
+    End Function
+
+    <Fact>
+    Public Sub I1_ImporteLAssemblageOuvertPuisAucun()
+        Dim f = Principale()
+        Importe(f, "data/assemblage.txt")
+        Assert.Equal(2, Champ(f, "nbsolides"))
+        Assert.Equal(1, Champ(f, "nbliaisons"))
+        Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")(0)
+        Assert.Equal("Bati-1", s(0).nom) : Assert.True(s(0).fixe)
+        Assert.Equal(255, CInt(s(1).r)) : Assert.Equal(0, CInt(s(1).g))
+        Assert.Equal("Bati-1", s(l.s1).nom) : Assert.Equal("Bras-1", s(l.s2).nom)
+        Assert.NotEqual(99, l.type)
+        Assert.Equal(1.0, l.v1.z)
+        ' Origins in millimetres, as a file opened gives them: the cylinders at (10, 20).
+        Assert.Equal(10.0, l.o.x) : Assert.Equal(20.0, l.o.y)
+        ' Ready for the schema, as a file opened.
+        Assert.True(l.Symbole2D(0).Points2D.Length > 1)
+        Dim textes = Importe(f, Nothing)
         Assert.Contains(textes, Function(t) t.Contains("Attention il n'y a pas d'assemblage Solidworks ouvert !"))
         Assert.Equal(0, Champ(f, "nbliaisons"))
     End Sub
@@ -30,12 +35,7 @@ Public Class ImportTests
     <Fact>
     Public Sub ReglesDeClassement_TypesNomsEtCouleurs()
         Dim f = Principale()
-        Environment.SetEnvironmentVariable("CALLANOR_SW_ASSEMBLY", Path.GetFullPath("data/assemblage_regles.txt"))
-        Try
-            Repond(DialogResult.OK, Sub() Clic(f, "RécupérerLaMaquetteOuverteToolStripMenuItem"))
-        Finally
-            Environment.SetEnvironmentVariable("CALLANOR_SW_ASSEMBLY", Nothing)
-        End Try
+        Importe(f, "data/assemblage_regles.txt")
         Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")
         ' Mates in the order searched; the suppressed one is left out.
         Assert.Equal(4, Champ(f, "nbliaisons"))
