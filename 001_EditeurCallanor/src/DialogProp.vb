@@ -17,7 +17,7 @@ Public Class DialogProp
         Dim db As New decade_data_block
         db.Reset()
         db.fichier_cao = Me.TextBox4.Text
-        db.cad_mode = Me.ComboBoxMode.SelectedItem.ToString
+        db.cad_mode = Convert.ToString(Me.ComboBoxMode.SelectedItem)
         db.UpdateFileType()
         Me.TextBox4.Text = db.fichier_cao
     End Sub

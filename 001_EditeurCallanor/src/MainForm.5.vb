@@ -33,17 +33,17 @@ Partial Public Class MainForm
         childNode = xmlDoc.CreateElement("HEAD")
         If Doc_Prop.titre <> "" Then
             tmpNode = xmlDoc.CreateElement("TITLE")
-            tmpNode.InnerXml = Doc_Prop.titre
+            tmpNode.InnerText = Doc_Prop.titre
             childNode.AppendChild(tmpNode)
         End If
         If Doc_Prop.commentaire <> "" Then
             tmpNode = xmlDoc.CreateElement("DESCRIPTION")
-            tmpNode.InnerXml = Doc_Prop.commentaire
+            tmpNode.InnerText = Doc_Prop.commentaire
             childNode.AppendChild(tmpNode)
         End If
         If Doc_Prop.auteur <> "" Then
             tmpNode = xmlDoc.CreateElement("AUTHOR")
-            tmpNode.InnerXml = Doc_Prop.auteur
+            tmpNode.InnerText = Doc_Prop.auteur
             childNode.AppendChild(tmpNode)
         End If
 
@@ -52,7 +52,7 @@ Partial Public Class MainForm
         If Doc_Prop.image_layout <> 0 Then
             If Doc_Prop.image_filename <> "" Then
                 tmpNode = xmlDoc.CreateElement("BACKGROUND")
-                tmpNode.InnerXml = Doc_Prop.image_filename
+                tmpNode.InnerText = Doc_Prop.image_filename
                 tmpNode.SetAttribute("LAYOUT", Doc_Prop.image_layout.ToString)
                 childNode.AppendChild(tmpNode)
             End If

@@ -58,6 +58,8 @@ Public Class FichierTests
     Public Sub E4_EnregistrerSousPuisEnregistrerEtRelire()
         Dim f = Principale()
         Ouvert()
+        ' A title with "&" and "<" is saved and read back unchanged.
+        Repond(DialogResult.OK, Sub() Clic(f, "GrapheStripMenuItem2"), Sub(d) Champ(d, "TextBox1").Text = "Essai R&D <1>")
         Dim avant = Resume_(f)
         Dim copie = Temporaire(".xml")
         CType(Champ(f, "SaveFileDialog1"), SaveFileDialog).FileName = copie
@@ -99,6 +101,17 @@ Public Class FichierTests
         SurUI(Sub() AppelleSur(f, "EnregistreFichier", copie))
         Assert.Contains("<BACKGROUND LAYOUT=""3"">" & image & "</BACKGROUND>", File.ReadAllText(copie))
         Assert.Contains("<TITLE>Pince</TITLE>", File.ReadAllText(copie))
+        ' A new document's mode is in no item: the dialog opens with no mode, OK keeps the rest.
+        SurUI(Sub() Clic(f, "NouveauFichierToolStripMenuItem"))
+        Dim mode As Integer = 0
+        Repond(DialogResult.OK, Sub() Clic(f, "GrapheStripMenuItem2"),
+               Sub(d)
+                   mode = Champ(d, "ComboBoxMode").SelectedIndex
+                   Champ(d, "TextBox3").Text = "Luc"
+               End Sub)
+        Assert.Equal(-1, mode)
+        Assert.Equal("Luc", Champ(f, "Doc_Prop").auteur)
+        Assert.Equal("C:\\maquette", Champ(f, "Doc_Prop").Decade_Datas.fichier_cao)
     End Sub
 
     <Fact>
