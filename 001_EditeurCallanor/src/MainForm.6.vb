@@ -37,6 +37,12 @@ Partial Public Class MainForm
                 Next
             End If
         Next
+        ' The source's traced lines go to the destination.
+        If Not Solides(solidesrc).PointsSolide Is Nothing Then
+            For Each p In Solides(solidesrc).PointsSolide
+                Solides(solidedest).AjoutePoint(p)
+            Next
+        End If
         ' This runs only after the loop has moved every joint reference off solidesrc.
         SupprimeSolide(solidesrc)
     End Sub
@@ -154,12 +160,8 @@ Partial Public Class MainForm
                     End If
                 Next
             End If
-            ' The form is repainted first, then every symbol is drawn on top through a Graphics
-            ' object that is not kept. The next repaint erases these drawings.
-            Me.Refresh()
-            For i = 0 To (Me.nbliaisons - 1)
-                Liaisons(i).TraceSymbole2D(mongraph, Me.PlanSchema, Me.EchSchema2D, Me.OxSchema, Me.OySchema, False)
-            Next
+            ' The schema page is redrawn whole: the symbols and the solids' lines.
+            Me.rafraichissement()
         ElseIf Me.SchemaMode >= 100 And Me.SchemaMode <= 113 Then
             ' on est en mode dessin d'une liaison
             'on crée le premier point de la liaison
@@ -250,8 +252,8 @@ Partial Public Class MainForm
                     'on ne trace que le pt reférençant la liaison, ou son image sur les autres solides
                     If Solides(i).PointsSolide(j).indexliaison = numliaison Then
                         'ok c'est sur cette liaison
-                        'on recupere le num du pt sur la liaison
-                        ixpacc = Solides(i).PointsSolide(j).indexpacc
+                        'on recupere le num du pt sur la liaison (indexpacc est sa position dans pointaccroche)
+                        ixpacc = Liaisons(numliaison).Symbole2D(Liaisons(numliaison).IndexSymboleAffiche).pointaccroche(Solides(i).PointsSolide(j).indexpacc).index
                         'on trouve pour ce numero le symbole actif de la liaison sur lequel il se trouve.
                         xaff = Liaisons(numliaison).Symbole2D(Liaisons(numliaison).IndexSymboleAffiche). _
                                 Points2DFinal(ixpacc).x
@@ -268,7 +270,7 @@ Partial Public Class MainForm
         Me.change_schema2D_Mode(0, "Inactif.")
     End Sub
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
-        If Me.SchemaMode = 1 Then
+        If Me.SchemaMode = 3 Then
             change_schema2D_Mode(0, "Inactif.")
         Else
             change_schema2D_Mode(3, "Cliquer sur la liaison à supprimer.")

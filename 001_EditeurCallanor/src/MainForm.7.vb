@@ -467,6 +467,8 @@ Partial Public Class MainForm
         End If
         If CheckBoxEnchainer.Checked Then
             info_psol1 = info_psol2
+            ' A free end of the chain belongs to the solid that the chain is tracing.
+            If info_psol1.typeobjet = 0 And garde >= 0 Then info_psol1.typeobjet = 1 : info_psol1.indexobjet = garde
             x1trace = info_psol1.x_coord
             y1trace = info_psol1.y_coord
         Else

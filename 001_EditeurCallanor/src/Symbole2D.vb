@@ -422,7 +422,7 @@ Public Class Symbole2D
 
             ' applique rotation et homothéties puis translate
 
-            If UBound(Couches) < 0 Then
+            If UBound(Points2D) < 0 Then
                 Exit Sub
             End If
 

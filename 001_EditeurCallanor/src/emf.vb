@@ -6,7 +6,7 @@ Public Class emf
 
     ''' <summary>
     ''' Copie le schéma 2D affiché dans le presse-papiers en métafichier amélioré : l'en-tête, puis
-    ''' les traits et cercles des symboles et les traits des solides, et l'enregistrement de fin.
+    ''' les formes des symboles et les traits des solides, et l'enregistrement de fin.
     ''' </summary>
     Public Shared Sub Copier_Schema_EMF()
         Dim f As MainForm = MainForm
@@ -36,15 +36,40 @@ Public Class emf
                         Case Symbole2D.shapetypes.ligne
                             Dim q = s.Points2DFinal(s.Couches(c, k).offset(1))
                             trait(CInt(p.x), CInt(p.y), CInt(q.x), CInt(q.y))
-                        Case Symbole2D.shapetypes.cercle
+                        Case Symbole2D.shapetypes.quadrilatere
+                            For m = 0 To 3
+                                Dim a = s.Points2DFinal(s.Couches(c, k).offset(m)), q = s.Points2DFinal(s.Couches(c, k).offset((m + 1) Mod 4))
+                                trait(CInt(a.x), CInt(a.y), CInt(q.x), CInt(q.y))
+                            Next
+                        Case Symbole2D.shapetypes.cercle, Symbole2D.shapetypes.arc_cercle, Symbole2D.shapetypes.rectangle
+                            ' EMR_ELLIPSE (42), EMR_ARC (45) or EMR_RECTANGLE (43): a box, and for the arc
+                            ' the points of its two ends.
                             Dim q = s.Points2DFinal(s.Couches(c, k).offset(1))
                             Dim rayon = CInt(Trigo.Distance(p.x, p.y, q.x, q.y))
-                            Dim e As EMRELLIPSE
+                            Dim e As EMRELLIPSE, bouts(1) As POINTL
                             e.emr.itype = 42 : e.emr.nsize = 24
                             e.rclbox.left = CInt(p.x) - rayon : e.rclbox.top = CInt(p.y) - rayon
                             e.rclbox.right = CInt(p.x) + rayon : e.rclbox.bottom = CInt(p.y) + rayon
+                            If s.Couches(c, k).type = Symbole2D.shapetypes.rectangle Then
+                                e.emr.itype = 43
+                                e.rclbox.left = Math.Min(CInt(p.x), CInt(q.x)) : e.rclbox.top = Math.Min(CInt(p.y), CInt(q.y))
+                                e.rclbox.right = Math.Max(CInt(p.x), CInt(q.x)) : e.rclbox.bottom = Math.Max(CInt(p.y), CInt(q.y))
+                            ElseIf s.Couches(c, k).type = Symbole2D.shapetypes.arc_cercle Then
+                                ' DisplayLayer draws clockwise on the page from angle a1 to a2; the record
+                                ' runs counterclockwise, so from a2 back to a1.
+                                Dim angles = s.Points2D(s.Couches(c, k).offset(2))
+                                Dim a1 As Integer = angles.x + s.angle, a2 As Integer = angles.y + s.angle
+                                e.emr.itype = 45 : e.emr.nsize = 40
+                                bouts(0).x = CInt(p.x + rayon * Math.Cos(a2 * Math.PI / 180)) : bouts(0).y = CInt(p.y + rayon * Math.Sin(a2 * Math.PI / 180))
+                                bouts(1).x = CInt(p.x + rayon * Math.Cos(a1 * Math.PI / 180)) : bouts(1).y = CInt(p.y + rayon * Math.Sin(a1 * Math.PI / 180))
+                            End If
                             w.Write(e.emr.itype) : w.Write(e.emr.nsize)
                             Ecrit(w, e.rclbox)
+                            If e.emr.itype = 45 Then
+                                For Each pt In bouts
+                                    w.Write(CInt(pt.x)) : w.Write(CInt(pt.y))
+                                Next
+                            End If
                             nb += 1UI
                             Etend(bornes, vide, CInt(e.rclbox.left), CInt(e.rclbox.top)) : Etend(bornes, vide, CInt(e.rclbox.right), CInt(e.rclbox.bottom))
                     End Select

@@ -332,8 +332,8 @@ Public Structure liaison
     End Sub
     ''' <summary>
     ''' Resets both scale pairs to 1 and reloads the three symbols for the current type; Edite
-    ''' changes type without calling this. A type with no case below, such as 99, keeps symbols with
-    ''' no file loaded.
+    ''' changes type without calling this. A type with no case below, such as 11 or 99, keeps empty
+    ''' symbols with no file loaded, whose two layers still carry the two solids' pens.
     ''' </summary>
     Public Sub InitSymbole()
         Dim i, a, b As Integer
@@ -352,7 +352,7 @@ Public Structure liaison
         ' Initialise les symboles 2D
         For i = 0 To Symbole2D.GetUpperBound(0)
             Symbole2D(i) = New Symbole2D.symbol_def
-            Symbole2D(i).RedimLayers(1)
+            Symbole2D(i).RedimLayers(2)
         Next i
 
         Select Case type
@@ -405,6 +405,7 @@ Public Structure liaison
     End Sub
     ''' <summary>
     ''' Every symbol's Styles(0) pen takes solid s1's colour and Styles(1) solid s2's, fully opaque.
+    ''' A symbol left with fewer layers (an unreadable file) keeps the pens it has.
     ''' Needs InitSymbole first; r, g or b outside 0 to 255 makes FromArgb throw.
     ''' </summary>
     Public Sub InitCouleursSymb(ByVal ListeSolides() As solide)
@@ -418,7 +419,7 @@ Public Structure liaison
         ref = Me.s1
 
         For i = 0 To a
-            If Not Me.Symbole2D(i) Is Nothing Then
+            If Me.Symbole2D(i).NbLayers > 0 Then
                 Me.Symbole2D(i).Styles(0).pinceau.Color = Drawing.Color.FromArgb(255, listecoul(ref).r, listecoul(ref).g, listecoul(ref).b)
             End If
         Next
@@ -427,7 +428,7 @@ Public Structure liaison
         ref = Me.s2
 
         For i = 0 To a
-            If Not Me.Symbole2D(i) Is Nothing Then
+            If Me.Symbole2D(i).NbLayers > 1 Then
                 Me.Symbole2D(i).Styles(1).pinceau.Color = Drawing.Color.FromArgb(255, listecoul(ref).r, listecoul(ref).g, listecoul(ref).b)
             End If
         Next

@@ -59,6 +59,15 @@ Public Class SchemaTests
         g = Ecran(f, Champ(f, "Liaisons")(0).o) : d = Ecran(f, Champ(f, "Liaisons")(3).o)
         Assert.InRange(g.X, 0, page.Width) : Assert.InRange(d.X, 0, page.Width)
         Assert.True(d.X - g.X > 300)
+        ' Joints of a type with no symbol (11, and 99 for an unknown code) load, draw and are saved.
+        Dim copie = Temporaire(".xml")
+        Ouvert("data/sans_symbole.xml")
+        SurUI(Sub()
+                  AppelleSur(f, "rafraichissement")
+                  AppelleSur(f, "EnregistreFichier", copie)
+              End Sub)
+        Ouvert(copie)
+        Assert.Equal({11, 99}, Enumerable.Range(0, 2).Select(Function(i) CInt(Champ(f, "Liaisons")(i).type)).ToArray())
     End Sub
 
     <Fact>
@@ -99,6 +108,17 @@ Public Class SchemaTests
         Souris(f, "MouseClick", cible)
         Assert.Equal(1.0, Champ(f, "Liaisons")(1).v1.y)
         Assert.Equal(0, Champ(f, "SchemaMode"))
+        ' Turning P1 through its three axes, and so both of its symbols, keeps Bras' line end on
+        ' P1's attachment point 2.
+        For k = 1 To 3
+            SurUI(Sub() Clic(f, "ToolStripMenuItem4"))
+            Souris(f, "MouseClick", Ecran(f, Champ(f, "Liaisons")(0).o))
+            Assert.Equal(Accroche(f, 0, 2), Ecran(f, Champ(f, "Solides")(1).PointsSolide(0).point))
+        Next
+        ' "Effacer" twice leaves the delete mode.
+        SurUI(Sub() Clic(f, "ToolStripMenuItem3"))
+        SurUI(Sub() Clic(f, "ToolStripMenuItem3"))
+        Assert.Equal(0, Champ(f, "SchemaMode"))
         ' S4: "Effacer", then a click on G1.
         SurUI(Sub() Clic(f, "ToolStripMenuItem3"))
         Souris(f, "MouseClick", Ecran(f, Champ(f, "Liaisons")(1).o))
@@ -118,16 +138,16 @@ Public Class SchemaTests
         Assert.Equal(4, piston.Length)
         Assert.Equal(1, piston(2).indexliaison) : Assert.Equal(2, piston(2).indexpacc)
         Assert.Equal(2, piston(3).indexliaison)
-        ' P1's side 2 (Bras) to H1's side 1 (Bati): two solids, CEC 1 (Bras) is kept.
-        Dim textes = Repond(DialogResult.OK, Sub()
-                                                 AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 0, 1).X, Accroche(f, 0, 1).Y, 0))
+        ' P1's side 2 (Bras) to H1's side 1 (Bati): two solids, CEC 2 (Bati) is kept with Bras' line.
+        Dim textes = Repond(DialogResult.Cancel, Sub()
+                                                 AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 0, 2).X, Accroche(f, 0, 2).Y, 0))
                                                  AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 3, 0).X, Accroche(f, 3, 0).Y, 0))
                                              End Sub)
         Assert.Single(textes)
         Assert.Equal(2, Champ(f, "nbsolides"))
         Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")
-        Assert.Equal("Bras", s(0).nom)
-        Assert.Equal({"Bras", "Bras", "Piston", "Bras"}, Enumerable.Range(0, 4).Select(Function(i) CStr(s(l(i).s1).nom)).ToArray())
+        Assert.Equal("Bati", s(0).nom)
+        Assert.Equal({"Bati", "Bati", "Piston", "Bati"}, Enumerable.Range(0, 4).Select(Function(i) CStr(s(l(i).s1).nom)).ToArray())
         Assert.Equal(4, s(0).PointsSolide.Length)
         ' Ortho: the second click is brought onto the first one's horizontal.
         SurUI(Sub() Champ(f, "CheckBoxOrtho").Checked = True)
@@ -135,6 +155,13 @@ Public Class SchemaTests
         Souris(f, "MouseClick", New Drawing.Point(480, 410))
         Assert.Equal(4, s(0).PointsSolide.Length)
         SurUI(Sub() Champ(f, "CheckBoxOrtho").Checked = False)
+        ' Chained from R1's side 1 (Piston) through two free points and back: three lines of Piston.
+        SurUI(Sub() Champ(f, "CheckBoxEnchainer").Checked = True)
+        For Each p In {Accroche(f, 2, 0), New Drawing.Point(400, 300), New Drawing.Point(480, 300), Accroche(f, 2, 0)}
+            Souris(f, "MouseClick", p)
+        Next
+        SurUI(Sub() Champ(f, "CheckBoxEnchainer").Checked = False)
+        Assert.Equal(10, Champ(f, "Solides")(1).PointsSolide.Length)
     End Sub
 
 End Class
