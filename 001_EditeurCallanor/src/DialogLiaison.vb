@@ -164,6 +164,7 @@ Public Class DialogLiaison
 
         ' Non-numeric text turns the edited box red and recomputes nothing.
         If IsNumeric(sender.Text) Then
+            sender.BackColor = Color.White
             Select Case somme
                 Case 12 'd2/d1=rapport
                     ' A zero divisor turns that box red and leaves the ratio unchanged, so no
@@ -185,8 +186,6 @@ Public Class DialogLiaison
                     val = S2D.StringToDouble(TextBoxD1.Text) * S2D.StringToDouble(ScalaireBox.Text)
                     TextBoxD2.Text = val.ToString
             End Select
-
-            sender = Color.White
         Else
             sender.BackColor = Color.Red
         End If

@@ -10,6 +10,15 @@ Public Class DialogSolide
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Under Mono a grid closed with a cell still in edit throws at the next showing, once
+    ''' EditeSolide has cleared the table: the grid is bound anew at each closing.
+    ''' </summary>
+    Private Sub DialogSolide_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Me.DataGridView1.DataSource = Nothing
+        Me.DataGridView1.DataSource = Me.DataSet1
+    End Sub
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Cancelling the picker leaves the preview and hidden R, G, B labels unchanged. The labels
         ' start at "0" and hold each channel as text from 0 to 255.

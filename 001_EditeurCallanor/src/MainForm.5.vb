@@ -611,6 +611,9 @@ Partial Public Class MainForm
         ' FormLoaded keeps paint and resize from running before the form and buffers are set up.
         If FormLoaded Then
             MyBase.OnPaint(e)
+            ' Under Mono a Graphics taken while the page was hidden keeps the page's old size, so
+            ' the page's surface is taken anew each time it is painted.
+            Viewable = TabGraphe.CreateGraphics
             RenduGraphe()
         End If
     End Sub
@@ -715,7 +718,7 @@ Partial Public Class MainForm
         ElseIf (Mode = 2) Or (Mode = 3) Then
             i = QuelSolideSurXY(e.X, e.Y)
             If i >= 0 Then
-                Solides(i).RenderBold(DrawingArea)
+                Solides(i).RenderBold(Viewable)
             Else
                 ' Redrawing the whole graph removes the bold highlight once the pointer leaves a
                 ' solid.

@@ -503,6 +503,8 @@ ByVal swMateEnt As SldWorks.MateEntity2)
             MsgBox("Attention il n'y a pas d'assemblage Solidworks ouvert !", MsgBoxStyle.Critical)
         Else
             indexctrte = 0
+            indexsolide = 0
+            indexmaxsolide = 0
             typectrte = ""
             Dim i As Integer
             Dim j As Integer
@@ -853,6 +855,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     End If
 
                     indexsolide = j
+                    indexmaxsolide = j
                     j = 1000
                 Else
 

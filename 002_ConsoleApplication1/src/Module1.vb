@@ -64,10 +64,10 @@ Module Module1
             ElseIf a.ToLower.StartsWith(e) Then
                 nomdst = a.Remove(0, e.Length)
             ElseIf a.ToLower.StartsWith(f) Then
-                ' /type= selects a subfolder of "dossier pièces inventor" next to the executable,
+                ' /type= selects a subfolder of "dossier Pièces Inventor" next to the executable,
                 ' where CopieOuCreePiece looks for part files first.
                 repsrc = My.Application.Info.DirectoryPath & "\"
-                repsrc += "dossier pièces inventor\"
+                repsrc += "dossier Pièces Inventor\"
                 repsrc += a.Remove(0, f.Length)
             End If
         Next

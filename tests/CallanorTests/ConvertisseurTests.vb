@@ -125,16 +125,21 @@ Public Class ConvertisseurTests
 
     <Fact>
     Public Sub SetDePiecesRemplaceLaPieceIntegree()
-        Dim sortie = NouveauDossier(), jeu = NouveauDossier()
+        ' The set "monset" of "dossier Pièces Inventor" beside the program, named by /type=.
+        Dim application = Champ(Type.GetType("ConsoleApplication1.My.MyProject, CallanorModInv"), Nothing, "Application")
+        Dim dossier = Path.Combine(application.Info.DirectoryPath, "dossier Pièces Inventor"), jeu = Path.Combine(dossier, "monset")
+        Directory.CreateDirectory(jeu)
         File.WriteAllText(Path.Combine(jeu, "pivot_ext.ipt"), "PART" & vbLf & "WORKPOINT Centre 0 0 0 True" & vbLf & "WORKPOINT Accrochage9 0 0 3 True" & vbLf &
                           "WORKAXIS X 0 0 0 1 0 0" & vbLf & "WORKAXIS Y 0 0 0 0 1 0" & vbLf & "WORKAXIS Z 0 0 0 0 0 1" & vbLf)
-        FixeChamp(Module1, Nothing, "fichierxml", Path.GetFullPath("data/schema.xml"))
-        FixeChamp(Module1, Nothing, "repdst", sortie)
-        FixeChamp(Module1, Nothing, "nomdst", "")
-        FixeChamp(Module1, Nothing, "Echelle", 1.0)
-        FixeChamp(Module1, Nothing, "ListePointsLies", Nothing)
-        FixeChamp(Module1, Nothing, "repsrc", jeu)
-        Repond(DialogResult.Yes, Sub() Appelle(Module1, Nothing, "Main"))
+        Dim sortie = NouveauDossier()
+        Dim ligne = GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)({"/file=" & Path.GetFullPath("data/schema.xml"), "/dir=" & sortie, "/type=monset"}))
+        Try
+            Convertit("", "", 1.0)
+        Finally
+            ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)({}))
+            Directory.Delete(dossier, True)
+        End Try
         Assert.Contains("Accrochage9", File.ReadAllText(Path.Combine(sortie, "pivot_ext.ipt")))
         Assert.DoesNotContain("Accrochage9", File.ReadAllText(Path.Combine(sortie, "pivot_int.ipt")))
     End Sub

@@ -49,6 +49,21 @@ Public Class GrapheTests
                   AppelleSur(f, "RenduGraphe")
               End Sub)
         Assert.Equal(Drawing.Color.Yellow.ToArgb(), CType(Champ(f, "BackBuffer"), Drawing.Bitmap).GetPixel(2, 2).ToArgb())
+        ' The window grows while the schema is shown: the graph, shown again, is painted whole.
+        Dim page As Control = Champ(f, "TabGraphe"), largeur = f.Width
+        Try
+            SurUI(Sub()
+                      Champ(f, "TabControl1").SelectedIndex = 0
+                      f.Width = largeur + 300
+                      Champ(f, "TabControl1").SelectedIndex = 1
+                      Using g = page.CreateGraphics()
+                          AppelleSur(page, "OnPaint", New PaintEventArgs(g, page.ClientRectangle))
+                      End Using
+                  End Sub)
+            Assert.Equal(CSng(page.Width), CType(Champ(f, "Viewable"), Drawing.Graphics).VisibleClipBounds.Width)
+        Finally
+            SurUI(Sub() f.Width = largeur)
+        End Try
     End Sub
 
     <Fact>
@@ -59,6 +74,11 @@ Public Class GrapheTests
                    Champ(d, "TextBox1").Text = "Pince"
                    Champ(d, "CheckBox1").Checked = True
                    CType(Champ(d, "DataSet1"), DataSet).Tables(0).Rows.Add("P9", "1", "2", "3")
+                   ' OK while a cell of the new row is still in edit.
+                   Dim grille As DataGridView = Champ(d, "DataGridView1")
+                   grille.CurrentCell = grille.Rows(grille.Rows.Count - 1).Cells(0)
+                   grille.BeginEdit(True)
+                   grille.EditingControl.Text = "P"
                End Sub)
         Assert.Equal(4, Champ(f, "nbsolides"))
         Assert.Equal("Pince", Champ(f, "Solides")(3).nom)
@@ -75,10 +95,20 @@ Public Class GrapheTests
         SurUI(Sub() Clic(f, "ToolStripButton6"))
         Dim bati = Centre(f, "Bati"), bras = Centre(f, "Bras")
         Souris(f, "MouseClick", bati.X, bati.Y)
+        ' Hovering a solid highlights it on the page itself.
+        Dim page As Control = Champ(f, "TabGraphe"), ecran As New Drawing.Bitmap(page.Width, page.Height)
+        FixeChamp(f.GetType(), f, "Viewable", Drawing.Graphics.FromImage(ecran))
+        Souris(f, "MouseMove", bras.X, bras.Y)
+        Dim gauche As Integer = CType(Champ(f, "Solides"), Array).Cast(Of Object).First(Function(x) x.nom = "Bras").x0B
+        Assert.Equal(Drawing.Color.Lime.ToArgb(), ecran.GetPixel(gauche + 8, bras.Y).ToArgb())
         ' The same solid clicked twice is ignored: no dialog opens.
         Assert.Empty(Repond(DialogResult.Cancel, Sub() AppelleSur(Champ(f, "TabGraphe"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, bati.X, bati.Y, 0))))
+        Dim couleurD1 As Drawing.Color
         Repond(DialogResult.OK, Sub() AppelleSur(Champ(f, "TabGraphe"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, bras.X, bras.Y, 0)),
                Sub(d)
+                   ' A d1 box once marked red turns white again with a number.
+                   Champ(d, "TextBoxD1").Text = "x" : Champ(d, "TextBoxD1").Text = "2"
+                   couleurD1 = Champ(d, "TextBoxD1").BackColor
                    Champ(d, "TextBox1").Text = "G9"
                    Champ(d, "ComboType").SelectedIndex = 2
                    Clic(d, "Button1")
@@ -89,6 +119,7 @@ Public Class GrapheTests
         ' Button1 swapped the two solids; the symbols take their colours.
         Assert.Equal(1, l.s1) : Assert.Equal(0, l.s2)
         Assert.Equal(Drawing.Color.FromArgb(255, 255, 0, 0), l.Symbole2D(0).Styles(1).pinceau.Color)
+        Assert.Equal(Drawing.Color.White, couleurD1)
         Assert.Equal(2, Champ(f, "Mode"))
     End Sub
 

@@ -14,9 +14,13 @@ Public Class ImportTests
     <Fact>
     Public Sub I1_ImporteLAssemblageOuvertPuisAucun()
         Dim f = Principale()
+        ' After a larger assembly, one with no mate leaves none of its solids.
+        Importe(f, "data/assemblage_regles.txt")
+        Importe(f, "data/assemblage_sans_contrainte.txt")
+        Assert.Equal(0, Champ(f, "nbsolides"))
         Importe(f, "data/assemblage.txt")
-        Assert.Equal(2, Champ(f, "nbsolides"))
-        Assert.Equal(1, Champ(f, "nbliaisons"))
+        Assert.Equal(3, Champ(f, "nbsolides"))
+        Assert.Equal(2, Champ(f, "nbliaisons"))
         Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")(0)
         Assert.Equal("Bati-1", s(0).nom) : Assert.True(s(0).fixe)
         Assert.Equal(255, CInt(s(1).r)) : Assert.Equal(0, CInt(s(1).g))
@@ -25,6 +29,9 @@ Public Class ImportTests
         Assert.Equal(1.0, l.v1.z)
         ' Origins in millimetres, as a file opened gives them: the cylinders at (10, 20).
         Assert.Equal(10.0, l.o.x) : Assert.Equal(20.0, l.o.y)
+        ' Carter-1, joined only by an in-place mate, is a solid of its own.
+        Dim surPlace = Champ(f, "Liaisons")(1)
+        Assert.Equal("Carter-1", s(surPlace.s1).nom) : Assert.Equal("Bati-1", s(surPlace.s2).nom)
         ' Ready for the schema, as a file opened.
         Assert.True(l.Symbole2D(0).Points2D.Length > 1)
         Dim textes = Importe(f, Nothing)

@@ -7,12 +7,20 @@ Public Class Vue3DTests
     Public Sub V1_VueOuverteManipuleePuisFermee()
         Dim f = Ouvert()
         Dim nombre As Integer, sommet As Object = Nothing, angle As Single, etat As Integer, titre As String = ""
+        Dim ouvertures As Integer = 0
         Dim veilleur As New Thread(
             Sub()
+                Dim premiere As Form = Nothing
                 For essai = 1 To 100
                     Thread.Sleep(100)
-                    Dim v = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType().Name = "visionneuse")
+                    Dim v = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType().Name = "visionneuse" AndAlso o IsNot premiere)
                     If v Is Nothing Then Continue For
+                    ouvertures += 1
+                    If ouvertures = 2 Then
+                        v.Invoke(Sub() v.Close())
+                        Exit For
+                    End If
+                    premiere = v
                     v.Invoke(Sub()
                                  etat = Champ(f, "State_visio3D")
                                  titre = Champ(f, "VoirLeSchéma3DToolStripMenuItem").Text
@@ -20,14 +28,16 @@ Public Class Vue3DTests
                                  sommet = Champ(Champ(v, "device"), "Source").Data(0)
                                  AppelleSur(v, "OnKeyPress", New KeyPressEventArgs("z"c))
                                  angle = Champ(v, "anglesourisbeta")
-                                 v.Close()
+                                 AppelleSur(v, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
                              End Sub)
-                    Exit For
                 Next
             End Sub) With {.IsBackground = True}
         veilleur.Start()
         SurUI(Sub() Clic(f, "VoirLeSchéma3DToolStripMenuItem"))
+        ' Escape ended the first view: the menu opens it again.
+        SurUI(Sub() Clic(f, "VoirLeSchéma3DToolStripMenuItem"))
         veilleur.Join()
+        Assert.Equal(2, ouvertures)
         Assert.Equal(2, etat)
         Assert.Equal("Cacher le schéma 3D", titre)
         ' Four joints and the rods between each solid's joints make triangles.

@@ -1816,11 +1816,11 @@ suivant:
 
         'Ici, il y a la gestion de la touche Esc ...et du clavier en général
         Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
-            ' 27 is Escape. Disposing destroys the window, so fenetre.Created turns false and the
-            ' loop in Main ends.
+            ' 27 is Escape. Closing raises FormClosing, which resets MainForm.State_visio3D, and
+            ' destroys the window, so fenetre.Created turns false and the loop in Main ends.
             If Asc(e.KeyChar) = 27 Then
                 'Appuyer sur Escape ferme la fenêtre
-                Me.Dispose()
+                Me.Close()
             End If
             ' Lower-case z and w turn the scene about y by 0.1 rad. Upper-case Z and W are taken
             ' for zoom below.
