@@ -612,7 +612,8 @@ Partial Public Class MainForm
         If FormLoaded Then
             MyBase.OnPaint(e)
             ' Under Mono a Graphics taken while the page was hidden keeps the page's old size, so
-            ' the page's surface is taken anew each time it is painted.
+            ' the page's surface is taken anew each time it is painted, the old one released here.
+            If Viewable IsNot Nothing Then Viewable.Dispose()
             Viewable = TabGraphe.CreateGraphics
             RenduGraphe()
         End If

@@ -62,7 +62,10 @@ Public Class GrapheTests
                   End Sub)
             Assert.Equal(CSng(page.Width), CType(Champ(f, "Viewable"), Drawing.Graphics).VisibleClipBounds.Width)
         Finally
-            SurUI(Sub() f.Width = largeur)
+            SurUI(Sub()
+                      f.Width = largeur
+                      Champ(f, "TabControl1").SelectedIndex = 0
+                  End Sub)
         End Try
     End Sub
 
@@ -96,9 +99,10 @@ Public Class GrapheTests
         Dim bati = Centre(f, "Bati"), bras = Centre(f, "Bras")
         Souris(f, "MouseClick", bati.X, bati.Y)
         ' Hovering a solid highlights it on the page itself.
-        Dim page As Control = Champ(f, "TabGraphe"), ecran As New Drawing.Bitmap(page.Width, page.Height)
+        Dim page As Control = Champ(f, "TabGraphe"), ecran As New Drawing.Bitmap(page.Width, page.Height), vue = Champ(f, "Viewable")
         FixeChamp(f.GetType(), f, "Viewable", Drawing.Graphics.FromImage(ecran))
         Souris(f, "MouseMove", bras.X, bras.Y)
+        FixeChamp(f.GetType(), f, "Viewable", vue)
         Dim gauche As Integer = CType(Champ(f, "Solides"), Array).Cast(Of Object).First(Function(x) x.nom = "Bras").x0B
         Assert.Equal(Drawing.Color.Lime.ToArgb(), ecran.GetPixel(gauche + 8, bras.Y).ToArgb())
         ' The same solid clicked twice is ignored: no dialog opens.
