@@ -12,11 +12,13 @@ Public Class DialogSolide
 
     ''' <summary>
     ''' Under Mono a grid closed with a cell still in edit throws at the next showing, once
-    ''' EditeSolide has cleared the table: the grid is bound anew at each closing.
+    ''' EditeSolide has cleared the table: the grid is bound anew at each closing. Setting
+    ''' DataSource clears DataMember under Mono: the table's name is given back after it.
     ''' </summary>
     Private Sub DialogSolide_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.DataGridView1.DataSource = Nothing
         Me.DataGridView1.DataSource = Me.DataSet1
+        Me.DataGridView1.DataMember = "TablePoints"
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

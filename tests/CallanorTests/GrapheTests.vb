@@ -72,24 +72,33 @@ Public Class GrapheTests
     <Fact>
     Public Sub G2_CreerUnSolideOkPuisAnnuler()
         Dim f = Ouvre()
+        Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton4"))
+        Assert.Equal(3, Champ(f, "nbsolides"))
+        Assert.Null(Champ(f, "Solides")(3).nom)
+        ' Opened again, a point is typed cell by cell in the grid.
         Repond(DialogResult.OK, Sub() Clic(f, "CréerUnSolideToolStripMenuItem"),
                Sub(d)
                    Champ(d, "TextBox1").Text = "Pince"
                    Champ(d, "CheckBox1").Checked = True
-                   CType(Champ(d, "DataSet1"), DataSet).Tables(0).Rows.Add("P9", "1", "2", "3")
-                   ' OK while a cell of the new row is still in edit.
                    Dim grille As DataGridView = Champ(d, "DataGridView1")
-                   grille.CurrentCell = grille.Rows(grille.Rows.Count - 1).Cells(0)
+                   grille.CurrentCell = grille.Rows(grille.NewRowIndex).Cells(0)
+                   For Each texte In {"P9", "1", "2", "3"}
+                       grille.BeginEdit(True)
+                       grille.EditingControl.Text = texte
+                       AppelleSur(grille, "ProcessDialogKey", Keys.Tab)
+                   Next
+                   ' OK while a cell of the new row is still in edit.
                    grille.BeginEdit(True)
                    grille.EditingControl.Text = "P"
                End Sub)
         Assert.Equal(4, Champ(f, "nbsolides"))
         Assert.Equal("Pince", Champ(f, "Solides")(3).nom)
         Assert.True(Champ(f, "Solides")(3).fixe)
+        Assert.Equal("P9", Champ(f, "ListePointsLies").liste(1).nom)
         Assert.Equal("Pince", Champ(f, "ListePointsLies").liste(1).nom_solide)
+        ' Opened again after that OK, it still shows.
         Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton4"))
         Assert.Equal(4, Champ(f, "nbsolides"))
-        Assert.Null(Champ(f, "Solides")(4).nom)
     End Sub
 
     <Fact>
