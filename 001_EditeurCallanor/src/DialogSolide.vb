@@ -11,14 +11,25 @@ Public Class DialogSolide
     End Sub
 
     ''' <summary>
-    ''' Under Mono a grid closed with a cell still in edit throws at the next showing, once
-    ''' EditeSolide has cleared the table: the grid is bound anew at each closing. Setting
-    ''' DataSource clears DataMember under Mono: the table's name is given back after it.
+    ''' Under Mono a grid bound to the table keeps only the first row typed at each showing, and
+    ''' throws at the next showing when closed with a cell still in edit: the grid is left
+    ''' unbound, filled from the table when shown and read back into it when closed.
     ''' </summary>
-    Private Sub DialogSolide_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub DialogSolide_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Not Me.Visible Then Exit Sub
         Me.DataGridView1.DataSource = Nothing
-        Me.DataGridView1.DataSource = Me.DataSet1
-        Me.DataGridView1.DataMember = "TablePoints"
+        Me.DataGridView1.Rows.Clear()
+        For Each ligne As DataRow In Me.DataSet1.Tables(0).Rows
+            Me.DataGridView1.Rows.Add(ligne.ItemArray)
+        Next
+    End Sub
+
+    Private Sub DialogSolide_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Me.DataGridView1.EndEdit()
+        Me.DataSet1.Tables(0).Clear()
+        For Each ligne As DataGridViewRow In Me.DataGridView1.Rows
+            If Not ligne.IsNewRow Then Me.DataSet1.Tables(0).Rows.Add(ligne.Cells(0).Value, ligne.Cells(1).Value, ligne.Cells(2).Value, ligne.Cells(3).Value)
+        Next
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -75,14 +75,14 @@ Public Class GrapheTests
         Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton4"))
         Assert.Equal(3, Champ(f, "nbsolides"))
         Assert.Null(Champ(f, "Solides")(3).nom)
-        ' Opened again, a point is typed cell by cell in the grid.
+        ' Opened again, two points are typed cell by cell in the grid.
         Repond(DialogResult.OK, Sub() Clic(f, "CréerUnSolideToolStripMenuItem"),
                Sub(d)
                    Champ(d, "TextBox1").Text = "Pince"
                    Champ(d, "CheckBox1").Checked = True
                    Dim grille As DataGridView = Champ(d, "DataGridView1")
                    grille.CurrentCell = grille.Rows(grille.NewRowIndex).Cells(0)
-                   For Each texte In {"P9", "1", "2", "3"}
+                   For Each texte In {"P9", "1", "2", "3", "P10", "4", "5", "6"}
                        grille.BeginEdit(True)
                        grille.EditingControl.Text = texte
                        AppelleSur(grille, "ProcessDialogKey", Keys.Tab)
@@ -96,6 +96,7 @@ Public Class GrapheTests
         Assert.True(Champ(f, "Solides")(3).fixe)
         Assert.Equal("P9", Champ(f, "ListePointsLies").liste(1).nom)
         Assert.Equal("Pince", Champ(f, "ListePointsLies").liste(1).nom_solide)
+        Assert.Equal("P10", Champ(f, "ListePointsLies").liste(2).nom)
         ' Opened again after that OK, it still shows.
         Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton4"))
         Assert.Equal(4, Champ(f, "nbsolides"))
