@@ -135,7 +135,7 @@ Partial Class DialogChoixCEC
         Me.AcceptButton = Me.ButtonCEC1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.CancelButton = Me.ButtonCEC2
+        Me.CancelButton = Me.Button1
         Me.ClientSize = New System.Drawing.Size(412, 262)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.PictureBox1)

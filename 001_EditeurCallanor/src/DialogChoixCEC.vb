@@ -9,10 +9,10 @@ Public Class DialogChoixCEC
     End Sub
 
     ''' <summary>
-    ''' Choosing class 2 returns Cancel, overriding the designer's No.
+    ''' Choosing class 2 returns the designer's No: Cancel, from the close box, chooses nothing.
     ''' </summary>
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCEC2.Click
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = Windows.Forms.DialogResult.No
         Me.Close()
     End Sub
 

@@ -128,7 +128,7 @@ Public Class DialogLiaison
     End Sub
 
     Private Sub TextBoxD1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxD1.Enter
-        If Not avant_dernier = 1 Then
+        If Not dernier_edite = 1 Then
             avant_dernier = dernier_edite
         End If
         dernier_edite = 1
@@ -136,7 +136,7 @@ Public Class DialogLiaison
     End Sub
 
     Private Sub TextBoxD2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxD2.Enter
-        If Not avant_dernier = 2 Then
+        If Not dernier_edite = 2 Then
             avant_dernier = dernier_edite
         End If
         dernier_edite = 2
@@ -144,7 +144,7 @@ Public Class DialogLiaison
     End Sub
 
     Private Sub ScalaireBox_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScalaireBox.Enter
-        If Not avant_dernier = 3 Then
+        If Not dernier_edite = 3 Then
             avant_dernier = dernier_edite
         End If
         dernier_edite = 3
@@ -214,6 +214,6 @@ Public Class DialogLiaison
         choixLiaison.CheckBox4.Checked = False
         choixLiaison.CheckBox5.Checked = False
         choixLiaison.CheckBox6.Checked = False
-        choixLiaison.Label1.Text = "Aucune liaison."
+        choixLiaison.Label1.Text = "Encastrement"
     End Sub
 End Class

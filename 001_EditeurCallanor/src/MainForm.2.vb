@@ -144,7 +144,7 @@ Inherits System.Windows.Forms.Form
 	''' <summary>
 	''' nIndex selects which capability of the device hDC is returned.
 	''' </summary>
-	Private Declare Function GetDeviceCaps Lib "gdi32" (ByVal hDC As Long, ByVal nIndex As Long) As Long
+	Private Declare Function GetDeviceCaps Lib "gdi32" (ByVal hDC As IntPtr, ByVal nIndex As Integer) As Integer
 #End Region
 
 #Region "Declarations"

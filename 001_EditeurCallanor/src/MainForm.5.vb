@@ -401,13 +401,17 @@ Partial Public Class MainForm
 
         infos = infos + ParamSet
         'lance programme callanor
-        PIS = Process.Start(cmdl, infos)
-        i = PIS.Id
-        ' Blocks until the helper exits, so the temporary file is not deleted while it may still
-        ' be reading it.
-        PIS.WaitForExit()
-
-        My.Computer.FileSystem.DeleteFile(NomFichierTemp)
+        ' The temporary file is deleted even when the helper cannot be started.
+        Try
+            PIS = Process.Start(cmdl, infos)
+            i = PIS.Id
+            ' Blocks until the helper exits, so the temporary file is not deleted while it may still
+            ' be reading it.
+            PIS.WaitForExit()
+            PIS.Dispose()
+        Finally
+            My.Computer.FileSystem.DeleteFile(NomFichierTemp)
+        End Try
     End Sub
 
     Private Sub TextBox3_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.Leave

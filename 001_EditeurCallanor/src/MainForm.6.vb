@@ -199,6 +199,7 @@ Partial Public Class MainForm
             End If
 
         End If
+        mongraph.Dispose()
     End Sub
     ''' <summary>
     ''' Snaps the reticle to any object within 8 px. While tracing with ortho on, it then forces the
@@ -242,7 +243,9 @@ Partial Public Class MainForm
         Liaisons(numliaison).v2.y = Liaisons(numliaison).v2.x
         Liaisons(numliaison).v2.x = saux
         'relance le tracé de la liaison
-        Liaisons(numliaison).TraceSymbole2D(Me.TabPageSchema2D.CreateGraphics, Me.PlanSchema, Me.EchSchema2D, Me.OxSchema, Me.OySchema, False)
+        Using g As Graphics = Me.TabPageSchema2D.CreateGraphics
+            Liaisons(numliaison).TraceSymbole2D(g, Me.PlanSchema, Me.EchSchema2D, Me.OxSchema, Me.OySchema, False)
+        End Using
         'on doit tracer le(s) solide(s) lié(s)
         Dim isol, ixpacc, xaff, yaff As Integer
         For i = 0 To nbsolides - 1

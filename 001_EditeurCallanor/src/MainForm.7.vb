@@ -89,6 +89,7 @@ Partial Public Class MainForm
         Dim liaisoncourante As liaison
         Dim Symbole2D As Symbole2D.symbol_def
         Dim cx, cy As Double
+        Dim bornes As Boolean = False
 
         For Indexliaisons = 0 To nbliaisons - 1
             liaisoncourante = Liaisons(Indexliaisons)
@@ -99,7 +100,9 @@ Partial Public Class MainForm
                 cx = If(PlanSchema = Plans.PlanZY, liaisoncourante.o.z, liaisoncourante.o.x)
                 cy = If(PlanSchema = Plans.PlanXZ, liaisoncourante.o.z, liaisoncourante.o.y)
 
-                If Indexliaisons = 0 Then
+                ' The first counted link seeds the bounds.
+                If Not bornes Then
+                    bornes = True
                     schema2DXmin = cx + Symbole2D.xmin
                     schema2DXmax = cx + Symbole2D.xmax
                     schema2DYmin = cy + Symbole2D.ymin
@@ -454,7 +457,7 @@ Partial Public Class MainForm
                 Case DialogResult.OK
                     FusionSolides(sa, sb)
                     garde = If(sb < sa, sa - 1, sa)
-                Case DialogResult.Cancel
+                Case DialogResult.No
                     FusionSolides(sb, sa)
                     garde = If(sa < sb, sb - 1, sb)
                 Case Else
@@ -515,8 +518,10 @@ Partial Public Class MainForm
                     ConvertXYZ_XY(Solides(i).PointsSolide(j + 1).point, x2, y2)
                     g.DrawLine(stylo, x1, y1, x2, y2)
                 Next
+                stylo.Dispose()
             End If
         Next
+        g.Dispose()
     End Sub
 
     ''' <summary>

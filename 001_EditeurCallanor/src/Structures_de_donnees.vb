@@ -71,9 +71,9 @@ Public Structure solide
             .DrawEllipse(stylo, New Rectangle(x0B, y0B, lRender, hRender))
             .DrawString(nom, tabpage.Font, Brushes.Black, xTextRender, yTextRender)
         End With
-        facade.Dispose()
+fin:    facade.Dispose()
         stylo.Dispose()
-fin:    Exit Sub
+        ombre.Dispose()
     End Sub
     Public Sub InitRender()
         ' Diagram coordinates are percentages of the tab page. For example, 50 on an

@@ -154,10 +154,11 @@ Public Class Symbole2D
 
             If form.Name <> "FormeX" Then
                 MsgBox("Erreur interne : Fichier symbole incompatible.", MsgBoxStyle.OkOnly, Nothing)
-                End
+                Exit Sub
             End If
 
             RaZ()
+            ReDim pointaccroche(-1)
 
             For Each node In form.ChildNodes
                 If node.Name = "POINTS" Then
@@ -314,6 +315,7 @@ Public Class Symbole2D
         Public Sub Clear_All(ByVal canvas As Panel)
             Dim gr As Graphics = canvas.CreateGraphics
             gr.Clear(Color.White)
+            gr.Dispose()
         End Sub
 
         Sub DisplayLayer(ByVal layer As Integer, ByVal formgraphics As Graphics, ByVal greyed As Boolean)
@@ -328,9 +330,14 @@ Public Class Symbole2D
             pinceau = Pens.Gray
             If Not greyed Then pinceau = Styles(layer).pinceau
 
-            For j = 0 To NbShapes(layer)
+            For j = 0 To NbShapes(layer) - 1
 
                 Select Case Couches(layer, j).type
+
+                    Case symbole2d.shapetypes.point
+                        x1 = Points2DFinal(Couches(layer, j).offset(0)).x
+                        y1 = Points2DFinal(Couches(layer, j).offset(0)).y
+                        formgraphics.DrawRectangle(pinceau, x1, y1, 1, 1)
 
                     Case symbole2d.shapetypes.ligne
                         x1 = Points2DFinal(Couches(layer, j).offset(0)).x
@@ -392,6 +399,30 @@ Public Class Symbole2D
                         Next
                         formgraphics.DrawPolygon(pinceau, points)
 
+                    Case symbole2d.shapetypes.triangle
+                        ReDim points(2)
+                        For i = 0 To 2
+                            points(i).X = Points2DFinal(Couches(layer, j).offset(i)).x
+                            points(i).Y = Points2DFinal(Couches(layer, j).offset(i)).y
+                        Next
+                        formgraphics.DrawPolygon(pinceau, points)
+
+                    Case symbole2d.shapetypes.ellipse
+                        ' The centre, then the ends of two half-axes: 32 points of
+                        ' centre + (end 1 - centre) cos t + (end 2 - centre) sin t.
+                        x1 = Points2DFinal(Couches(layer, j).offset(0)).x
+                        y1 = Points2DFinal(Couches(layer, j).offset(0)).y
+                        x2 = Points2DFinal(Couches(layer, j).offset(1)).x - x1
+                        y2 = Points2DFinal(Couches(layer, j).offset(1)).y - y1
+                        s1 = Points2DFinal(Couches(layer, j).offset(2)).x - x1
+                        s2 = Points2DFinal(Couches(layer, j).offset(2)).y - y1
+                        ReDim points(31)
+                        For i = 0 To 31
+                            points(i).X = x1 + x2 * Math.Cos(i * Math.PI / 16) + s1 * Math.Sin(i * Math.PI / 16)
+                            points(i).Y = y1 + y2 * Math.Cos(i * Math.PI / 16) + s2 * Math.Sin(i * Math.PI / 16)
+                        Next
+                        formgraphics.DrawPolygon(pinceau, points)
+
                 End Select
 
             Next
@@ -436,9 +467,9 @@ Public Class Symbole2D
             For i = LBound(Points2D) To UBound(Points2D)
                 x1 = Points2D(i).x
                 y1 = Points2D(i).y
-                If x1 = x0 And y1 = y0 Then
-                    x2 = x0
-                    y2 = y0
+                If x1 = x0_brut And y1 = y0_brut Then
+                    x2 = 0
+                    y2 = 0
                 Else
                     x2 = (x1 - x0_brut) * Math.Cos(angle_) - (y1 - y0_brut) * Math.Sin(angle_)
                     y2 = (x1 - x0_brut) * Math.Sin(angle_) + (y1 - y0_brut) * Math.Cos(angle_)
@@ -473,16 +504,21 @@ Public Class Symbole2D
             Dim j_ As Integer
 
             If NbLayers < 1 Then Exit Sub
+            ' The bounds start from the first shape of the first layer that has one.
+            For i = 0 To NbLayers - 1
+                If NbShapes(i) > 0 Then Exit For
+            Next
+            If i = NbLayers Then Exit Sub
 
-            x1 = Points2DFinal(Couches(0, 0).offset(0)).x
-            y1 = Points2DFinal(Couches(0, 0).offset(0)).y
+            x1 = Points2DFinal(Couches(i, 0).offset(0)).x
+            y1 = Points2DFinal(Couches(i, 0).offset(0)).y
             xmax_clic = x1
             xmin_clic = x1
             ymax_clic = y1
             ymin_clic = y1
 
-            x1 = Points2DBrut(Couches(0, 0).offset(0)).x
-            y1 = Points2DBrut(Couches(0, 0).offset(0)).y
+            x1 = Points2DBrut(Couches(i, 0).offset(0)).x
+            y1 = Points2DBrut(Couches(i, 0).offset(0)).y
             xmax = x1
             xmin = x1
             ymax = y1

@@ -7,9 +7,9 @@ Imports SldWorks
 Public Class analyseur_contraintes
 
     Structure axe1
-        Dim x As Long
-        Dim y As Long
-        Dim z As Long
+        Dim x As Double
+        Dim y As Double
+        Dim z As Double
     End Structure
 
     Structure carctsolides
@@ -75,7 +75,7 @@ Public Class analyseur_contraintes
     Dim indexctrte As Integer
     Dim typectrte As String
     Dim typeentite(2) As Integer
-    Dim listeaxes(3) As Long
+    Dim listeaxes(3) As Double
     Dim indexsolide As Integer
     Dim indexmaxsolide As Integer
     Dim nompiece As String
@@ -230,7 +230,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
         End If
 
         ' Only the first entity's direction is kept, so that the second call can classify against
-        ' it. Each component is stored as a Long, so it is rounded to a whole number.
+        ' it.
         If numentitectrte = 1 Then
             listeaxes(1) = swEntityParams(3)
             listeaxes(2) = swEntityParams(4)
@@ -816,6 +816,8 @@ ByVal swMateEnt As SldWorks.MateEntity2)
         Next
 
         For k = 1 To 2
+            ' The second piece is a component of its own, with its own fixed flag and colour.
+            If k = 2 Then swComponent = CType(swModel, SldWorks.AssemblyDoc).GetComponentByName(pieces(2))
             For j = 1 To 999
 
                 Dim couleur
@@ -844,9 +846,22 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                             listecaractsolides(j).g = 140
                             listecaractsolides(j).b = 140
                         Else
-                            listecaractsolides(j).r = swComponent.GetParent.MaterialPropertyValues(0) * 255
-                            listecaractsolides(j).g = swComponent.GetParent.MaterialPropertyValues(1) * 255
-                            listecaractsolides(j).b = swComponent.GetParent.MaterialPropertyValues(2) * 255
+                            ' As in ProcessMateEntity, a parent with no colour gives 140.
+                            Try
+                                listecaractsolides(j).r = swComponent.GetParent.MaterialPropertyValues(0) * 255
+                            Catch ex As Exception
+                                listecaractsolides(j).r = 140
+                            End Try
+                            Try
+                                listecaractsolides(j).g = swComponent.GetParent.MaterialPropertyValues(1) * 255
+                            Catch ex As Exception
+                                listecaractsolides(j).g = 140
+                            End Try
+                            Try
+                                listecaractsolides(j).b = swComponent.GetParent.MaterialPropertyValues(2) * 255
+                            Catch ex As Exception
+                                listecaractsolides(j).b = 140
+                            End Try
                         End If
                     Else
                         listecaractsolides(j).r = couleur(0) * 255
@@ -865,9 +880,6 @@ ByVal swMateEnt As SldWorks.MateEntity2)
 
                     End If
                 End If
-                listeddl(indexctrte).axe.x = listeaxes(1)
-                listeddl(indexctrte).axe.y = listeaxes(2)
-                listeddl(indexctrte).axe.z = listeaxes(3)
             Next
             ' The first piece opens a new entry with type 0 and the second piece completes it, as
             ' ProcessMateEntity does for entities 1 and 2.
@@ -875,6 +887,9 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                 indexctrte = indexctrte + 1
                 listeddl(indexctrte).s1 = nompiece
                 listeddl(indexctrte).type = 0
+                listeddl(indexctrte).axe.x = listeaxes(1)
+                listeddl(indexctrte).axe.y = listeaxes(2)
+                listeddl(indexctrte).axe.z = listeaxes(3)
             Else
                 listeddl(indexctrte).s2 = nompiece
             End If

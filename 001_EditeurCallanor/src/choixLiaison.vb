@@ -62,7 +62,7 @@ Public Class choixLiaison
         If rotation(1) = 0 And rotation(2) = 0 And rotation(3) = 0 Then
             If translation(1) = 0 And translation(2) = 0 And translation(3) = 0 Then
                 'aucun
-                Label1.Text = "Aucune liaison"
+                Label1.Text = "Encastrement"
                 I1.Image = My.Resources.vide
                 I2.Image = My.Resources.vide
                 I3.Image = My.Resources.vide

@@ -36,11 +36,25 @@ Public Class emf
                         Case Symbole2D.shapetypes.ligne
                             Dim q = s.Points2DFinal(s.Couches(c, k).offset(1))
                             trait(CInt(p.x), CInt(p.y), CInt(q.x), CInt(q.y))
-                        Case Symbole2D.shapetypes.quadrilatere
-                            For m = 0 To 3
-                                Dim a = s.Points2DFinal(s.Couches(c, k).offset(m)), q = s.Points2DFinal(s.Couches(c, k).offset((m + 1) Mod 4))
+                        Case Symbole2D.shapetypes.quadrilatere, Symbole2D.shapetypes.triangle
+                            Dim n As Integer = If(s.Couches(c, k).type = Symbole2D.shapetypes.triangle, 3, 4)
+                            For m = 0 To n - 1
+                                Dim a = s.Points2DFinal(s.Couches(c, k).offset(m)), q = s.Points2DFinal(s.Couches(c, k).offset((m + 1) Mod n))
                                 trait(CInt(a.x), CInt(a.y), CInt(q.x), CInt(q.y))
                             Next
+                        Case Symbole2D.shapetypes.ellipse
+                            ' As DisplayLayer draws it: 32 lines around the centre, half-axes to offsets 1 and 2.
+                            Dim u = s.Points2DFinal(s.Couches(c, k).offset(1)), v = s.Points2DFinal(s.Couches(c, k).offset(2))
+                            Dim pt = Function(t As Double) New Point(CInt(p.x + (u.x - p.x) * Math.Cos(t * Math.PI / 16) + (v.x - p.x) * Math.Sin(t * Math.PI / 16)),
+                                                                     CInt(p.y + (u.y - p.y) * Math.Cos(t * Math.PI / 16) + (v.y - p.y) * Math.Sin(t * Math.PI / 16)))
+                            For m = 0 To 31
+                                trait(pt(m).X, pt(m).Y, pt(m + 1).X, pt(m + 1).Y)
+                            Next
+                        Case Symbole2D.shapetypes.point
+                            ' EMR_SETPIXELV (15): the point and a black COLORREF.
+                            w.Write(15UI) : w.Write(20UI) : w.Write(CInt(p.x)) : w.Write(CInt(p.y)) : w.Write(0UI)
+                            nb += 1UI
+                            Etend(bornes, vide, CInt(p.x), CInt(p.y))
                         Case Symbole2D.shapetypes.cercle, Symbole2D.shapetypes.arc_cercle, Symbole2D.shapetypes.rectangle
                             ' EMR_ELLIPSE (42), EMR_ARC (45) or EMR_RECTANGLE (43): a box, and for the arc
                             ' the points of its two ends.
@@ -130,15 +144,15 @@ Public Class emf
 #Region "Types liste"
 
     Private Structure RECTL
-        Dim left As Long
-        Dim top As Long
-        Dim right As Long
-        Dim bottom As Long
+        Dim left As Integer
+        Dim top As Integer
+        Dim right As Integer
+        Dim bottom As Integer
     End Structure
 
     Private Structure POINTL
-        Dim x As Long
-        Dim y As Long
+        Dim x As Integer
+        Dim y As Integer
     End Structure
 
     ''' <summary>
@@ -172,8 +186,8 @@ Public Class emf
         Dim nVersion As UInteger
         Dim nBytes As UInteger
         Dim nRecords As UInteger
-        Dim nHandles As UInteger
-        Dim sReserved As UInteger
+        Dim nHandles As UShort
+        Dim sReserved As UShort
         Dim nDescription As UInteger
         Dim offDescription As UInteger
         Dim nPalEntries As UInteger

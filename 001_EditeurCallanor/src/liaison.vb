@@ -274,6 +274,7 @@ Public Structure liaison
                 .DrawString(nom, tabpage.Font, Drawing.Brushes.Black, x1, y1)
             End With
         End If
+        pinceau.Dispose()
 
     End Sub
     ''' <summary>

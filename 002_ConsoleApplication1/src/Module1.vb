@@ -53,12 +53,11 @@ Module Module1
             If a.ToLower.StartsWith(b) Then
                 fichierxml = a.Remove(0, b.Length)
                 ' Giving a file or a folder on the command line counts as non-interactive, so the
-                ' scale prompt is skipped. A /scale= that comes before /file= or /dir= is
-                ' overwritten by 1.0; put it after to keep it.
-                Echelle = 1.0
+                ' scale prompt is skipped. A /scale= given before them is kept.
+                If Echelle = 0.0 Then Echelle = 1.0
             ElseIf a.ToLower.StartsWith(c) Then
                 repdst = a.Remove(0, c.Length)
-                Echelle = 1.0
+                If Echelle = 0.0 Then Echelle = 1.0
             ElseIf a.ToLower.StartsWith(d) Then
                 Echelle = StringToDouble(a.Remove(0, d.Length))
             ElseIf a.ToLower.StartsWith(e) Then
@@ -248,8 +247,8 @@ Module Module1
                         zz = ChercheAttribut(n2.Attributes, "RGB")
                         ' The first character is a prefix and is dropped. Shorter values are
                         ' left-padded to six digits, e.g. "#FF" → "0000FF" → r=0, g=0, b=255.
-                        zz = zz.Remove(0, 1)
                         If zz <> "" Then
+                            zz = zz.Remove(0, 1)
                             If zz.Length < 6 Then zz = "000000".Substring(0, 6 - zz.Length) & zz
                             Solides(k).r = ConvertHex2Int(zz.Substring(0, 2))
                             Solides(k).g = ConvertHex2Int(zz.Substring(2, 2))
@@ -372,7 +371,7 @@ Module Module1
         Dim po4, po5 As Inventor.ComponentOccurrence
         Dim nomf As String, assdst As Inventor.AssemblyDocument
         Dim sc As Inventor.AssemblyComponentDefinition
-        Dim m As Inventor.Matrix
+        Dim m, m2 As Inventor.Matrix, vy As Inventor.Vector
         Dim p6, p7 As Inventor.PartComponentDefinition           'Solides de la tige
         Dim a As Double, oWP As Inventor.WorkPoint
         Dim nomf1, nomf2 As String
@@ -399,7 +398,7 @@ Module Module1
 
         Dim dirInfo As System.IO.DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(repdst)
 
-        If dirInfo.Attributes = IO.FileAttributes.ReadOnly Then
+        If (dirInfo.Attributes And IO.FileAttributes.ReadOnly) = IO.FileAttributes.ReadOnly Then
             MsgBox("Le répertoire de création du schéma est en lecture seule !", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
@@ -431,6 +430,7 @@ Module Module1
 
         'Création de la matrice de transformation
         m = oTransGeom.CreateMatrix()
+        m2 = oTransGeom.CreateMatrix()
 
         'Créer les sous-assemblages
         For i = 0 To nbsolides - 1
@@ -445,21 +445,24 @@ Module Module1
                 'Calculer les coordonnées du point de liaison par rapport aux axes locaux
                 If Liaisons(j).s1 = i Or Liaisons(j).s2 = i Then
                     'Positionner la pièce par rapport aux axes locaux du sous-assemblage
-                    If Liaisons(j).v2.x <> 0.0 Or Liaisons(j).v2.y <> 0.0 Or Liaisons(j).v2.z <> 0.0 Then
-                        m.SetToRotateTo(oTransGeom.CreateVector(0.0, 1.0, 0.0),
-                            oTransGeom.CreateVector(Liaisons(j).v2.x, Liaisons(j).v2.y, Liaisons(j).v2.z))
-                    End If
+                    ' The symbol's z goes onto v1, then a turn about v1 brings its y onto v2.
                     m.SetToRotateTo(oTransGeom.CreateVector(0.0, 0.0, 1.0),
                         oTransGeom.CreateVector(Liaisons(j).v1.x, Liaisons(j).v1.y, Liaisons(j).v1.z))
+                    If Liaisons(j).v2.x <> 0.0 Or Liaisons(j).v2.y <> 0.0 Or Liaisons(j).v2.z <> 0.0 Then
+                        vy = oTransGeom.CreateVector(0.0, 1.0, 0.0)
+                        vy.TransformBy(m)
+                        m2.SetToRotateTo(vy, oTransGeom.CreateVector(Liaisons(j).v2.x, Liaisons(j).v2.y, Liaisons(j).v2.z))
+                        m.PreMultiplyBy(m2)
+                    End If
                     ' Script positions are multiplied by EchUnite, e.g. x = 0.25 becomes 25 in
                     ' Inventor's internal length unit (cm).
                     m.SetTranslation(oTransGeom.CreateVector(
                         Liaisons(j).o.x * EchUnite, Liaisons(j).o.y * EchUnite, Liaisons(j).o.z * EchUnite))
 
-                    ' Each joint adds its symbol to a solid's sub-assembly in joint order, so the
-                    ' k-th occurrence there belongs to the k-th joint involving that solid. The
-                    ' constraint loop below relies on this through nbcontr. A joint whose two
-                    ' sides are the same solid places only the side-1 symbol.
+                    ' Each joint of type 0..10 adds its symbol to a solid's sub-assembly in joint
+                    ' order, so the k-th occurrence there belongs to the k-th such joint involving
+                    ' that solid. The constraint loop below relies on this through nbcontr. A joint
+                    ' whose two sides are the same solid places only the side-1 symbol.
                     If Liaisons(j).s1 = i Then
                         'Positionnement coté solide 1
                         Select Case Liaisons(j).type
@@ -617,8 +620,9 @@ Module Module1
 
         For i = 0 To nbliaisons - 1
             ' nbcontr(s) starts at 1 because Occurrences.Item is 1-based, and it advances once per
-            ' joint involving s. po4 and po5 are therefore the symbols placed for joint i in each
-            ' sub-assembly.
+            ' symbol placed in s. po4 and po5 are therefore the symbols placed for joint i in each
+            ' sub-assembly. A type 99 joint placed none and takes no constraint.
+            If Liaisons(i).type = 99 Then Continue For
             po4 = sc1(Liaisons(i).s1).Definition.Occurrences.Item(nbcontr(Liaisons(i).s1))
             po5 = sc1(Liaisons(i).s2).Definition.Occurrences.Item(nbcontr(Liaisons(i).s2))
 
@@ -651,7 +655,8 @@ Module Module1
             End Select
 
             nbcontr(Liaisons(i).s1) = nbcontr(Liaisons(i).s1) + 1
-            nbcontr(Liaisons(i).s2) = nbcontr(Liaisons(i).s2) + 1
+            ' A joint whose two sides are the same solid placed one symbol there.
+            If Liaisons(i).s2 <> Liaisons(i).s1 Then nbcontr(Liaisons(i).s2) = nbcontr(Liaisons(i).s2) + 1
 
         Next i
 

@@ -145,6 +145,8 @@ Namespace Microsoft.DirectX.Direct3D
         End Function
         Public Sub Unlock()
         End Sub
+        Public Sub Dispose()
+        End Sub
     End Class
 
     Public Class Device

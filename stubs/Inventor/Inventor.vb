@@ -78,6 +78,11 @@ Namespace Inventor
                 Return Math.Sqrt(X * X + Y * Y + Z * Z)
             End Get
         End Property
+        ''' <summary>Turns the vector by the matrix's rotation.</summary>
+        Public Sub TransformBy(m As Matrix)
+            Dim t = m.Turn(Me)
+            X = t.X : Y = t.Y : Z = t.Z
+        End Sub
     End Class
 
     Public Class Line
@@ -125,6 +130,16 @@ Namespace Inventor
             Cell(0, 1) -= s * kz : Cell(1, 0) += s * kz
             Cell(0, 2) += s * ky : Cell(2, 0) -= s * ky
             Cell(1, 2) -= s * kx : Cell(2, 1) += s * kx
+        End Sub
+        ''' <summary>The matrix becomes a times itself: a is applied after it.</summary>
+        Public Sub PreMultiplyBy(a As Matrix)
+            Dim r(3, 3) As Double
+            For i = 0 To 3
+                For j = 0 To 3
+                    For k = 0 To 3 : r(i, j) += a.Cell(i, k) * Cell(k, j) : Next
+                Next
+            Next
+            Cell = r
         End Sub
         Public Sub SetTranslation(v As Vector)
             Cell(0, 3) = v.X : Cell(1, 3) = v.Y : Cell(2, 3) = v.Z

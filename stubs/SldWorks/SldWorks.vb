@@ -83,7 +83,12 @@ Namespace SldWorks
         End Function
     End Class
 
+    Public Interface AssemblyDoc
+        Function GetComponentByName(nom As String) As Component2
+    End Interface
+
     Public Class ModelDoc2
+        Implements AssemblyDoc
         Public ReadOnly Extension As New ModelDocExtension
         Public ReadOnly SelectionManager As New SelectionMgr
         Friend Features As New Dictionary(Of String, Feature)
@@ -116,6 +121,13 @@ Namespace SldWorks
 
         Private Shared Function Nombre(s As String) As Double
             Return Double.Parse(s, Globalization.CultureInfo.InvariantCulture)
+        End Function
+
+        ''' <summary>The component of that name ("_" for a space), or Nothing.</summary>
+        Public Function GetComponentByName(nom As String) As Component2 Implements AssemblyDoc.GetComponentByName
+            Dim c As Component2 = Nothing
+            Composants.TryGetValue(nom.Replace("_", " "), c)
+            Return c
         End Function
 
         Public Sub ClearSelection2(tout As Boolean)

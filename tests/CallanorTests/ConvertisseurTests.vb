@@ -22,6 +22,24 @@ Public Class ConvertisseurTests
         Return Repond(DialogResult.Yes, Sub() Appelle(Module1, Nothing, "Main"))
     End Function
 
+    ''' <summary>Runs Main with this command line, as the editor starts the converter.</summary>
+    Private Shared Function ConvertitEnLigne(ParamArray arguments As String()) As List(Of String)
+        Dim application = Champ(Type.GetType("ConsoleApplication1.My.MyProject, CallanorModInv"), Nothing, "Application")
+        Dim ligne = GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)(arguments))
+        Try
+            FixeChamp(Module1, Nothing, "fichierxml", "")
+            FixeChamp(Module1, Nothing, "repdst", "")
+            FixeChamp(Module1, Nothing, "nomdst", "")
+            FixeChamp(Module1, Nothing, "repsrc", "")
+            FixeChamp(Module1, Nothing, "Echelle", 0.0)
+            FixeChamp(Module1, Nothing, "ListePointsLies", Nothing)
+            Return Repond(DialogResult.Yes, Sub() Appelle(Module1, Nothing, "Main"))
+        Finally
+            ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)({}))
+        End Try
+    End Function
+
     Private Shared Function Lignes(fichier As String, debut As String) As String()
         Return File.ReadAllLines(fichier).Where(Function(l) l.StartsWith(debut)).ToArray()
     End Function
@@ -43,26 +61,29 @@ Public Class ConvertisseurTests
         ' Constraints per joint type: pivot (flush + axis), glissière (flush + axis), rotule (point), hélicoïdale (axis + screw).
         Dim c = Lignes(haut, "CONSTRAINT").Select(Function(l) l.Split("|"c)(0).Trim()).ToArray()
         Assert.Equal({"CONSTRAINT Flush", "CONSTRAINT Mate", "CONSTRAINT Flush", "CONSTRAINT Mate", "CONSTRAINT Mate", "CONSTRAINT Mate", "CONSTRAINT RotateTranslate"}, c)
-        ' Bras: the pivot symbol at the origin, the glissière symbol at x = 0.1 m = 10 cm turned onto x, a rod between them, the linked point.
+        ' Bras: the pivot symbol at the origin, its y turned onto v2 = x; the glissière symbol at x = 0.1 m = 10 cm
+        ' turned onto x; a rod between them, the linked point.
         Dim bras = Lignes(Path.Combine(sortie, "Bras.iam"), "OCCURRENCE")
-        Assert.Contains("pivot_int:1", bras(0)) : Assert.Contains("| 1 0 0 0 0 1 0 0 0 0 1 0 |", bras(0))
+        Assert.Contains("pivot_int:1", bras(0)) : Assert.Contains("| 0 1 0 0 -1 0 0 0 0 0 1 0 |", bras(0))
         Assert.Contains("gliss_ext:1", bras(1)) : Assert.Contains("| 0 0 1 10 0 1 0 0 -1 0 0 0 |", bras(1))
         Assert.Contains("tige 1_ 0:1", bras(2))
         Assert.StartsWith("OCCURRENCE PL1 |", bras(3))
         Assert.Equal(2, Lignes(Path.Combine(sortie, "Bras.iam"), "CONSTRAINT Mate | tige").Length)
-        ' The rod's length is the distance between the nearest attachment points, (0,1,0) and (9,0,0).
-        Assert.Equal(Math.Sqrt(82), Longueur(Path.Combine(sortie, "tige 1_ 0.ipt")), 6)
+        ' The rod's length is the distance between the nearest attachment points, the pivot's (0,1,0) turned
+        ' to (1,0,0), and (9,0,0).
+        Assert.Equal(8.0, Longueur(Path.Combine(sortie, "tige 1_ 0.ipt")), 6)
     End Sub
 
     <Fact>
     Public Sub C2_EchelleDeuxDonneDesPiecesDerivees()
         Dim sortie = NouveauDossier()
-        Convertit(Path.GetFullPath("data/schema.xml"), sortie, 2.0)
+        ' /scale= before /file= and /dir= is kept.
+        ConvertitEnLigne("/scale=2", "/file=" & Path.GetFullPath("data/schema.xml"), "/dir=" & sortie)
         Assert.True(File.Exists(Path.Combine(sortie, "pivot_ext_orig.ipt")))
         Dim derivee = File.ReadAllLines(Path.Combine(sortie, "pivot_ext.ipt"))
         Assert.Contains(derivee, Function(l) l.StartsWith("DERIVED 2 ") And l.EndsWith("pivot_ext_orig.ipt"))
-        ' Rods are measured between the scaled attachment points: (0,2,0) and (8,0,0).
-        Assert.Equal(Math.Sqrt(68), Longueur(Path.Combine(sortie, "tige 1_ 0.ipt")), 6)
+        ' Rods are measured between the scaled attachment points: (2,0,0) and (8,0,0).
+        Assert.Equal(6.0, Longueur(Path.Combine(sortie, "tige 1_ 0.ipt")), 6)
         Assert.True(File.Exists(Path.Combine(sortie, "SchemaCinematique.iam")))
     End Sub
 
@@ -90,6 +111,18 @@ Public Class ConvertisseurTests
         textes = Convertit(Path.GetFullPath("data/sans_liaison.xml"), sortie, 1.0)
         Assert.Contains(textes, Function(t) t.Contains("Il n'y a aucune liaison en mémoire !"))
         Assert.Empty(Directory.GetFiles(sortie))
+    End Sub
+
+    <Fact>
+    Public Sub JointInconnuEtSolideSansCouleur()
+        ' X1, of an unknown type, places no symbol: G1's constraints still join the glissière's two halves.
+        Dim sortie = NouveauDossier()
+        Convertit(Path.GetFullPath("data/inconnue.xml"), sortie, 1.0)
+        Dim c = Lignes(Path.Combine(sortie, "SchemaCinematique.iam"), "CONSTRAINT")
+        Assert.Equal(4, c.Length)
+        Assert.Contains("Bras:1/", c(2)) : Assert.Contains("Piston:1/", c(2))
+        ' Bras, with no colour of its own, is built; its second axis is the glissière's, at x = 1.1 m, along x.
+        Assert.Contains("WORKAXIS Axe_de_travail2 110 0 0 1 0 0", File.ReadAllText(Path.Combine(sortie, "Bras.iam")))
     End Sub
 
     <Fact>
@@ -132,12 +165,9 @@ Public Class ConvertisseurTests
         File.WriteAllText(Path.Combine(jeu, "pivot_ext.ipt"), "PART" & vbLf & "WORKPOINT Centre 0 0 0 True" & vbLf & "WORKPOINT Accrochage9 0 0 3 True" & vbLf &
                           "WORKAXIS X 0 0 0 1 0 0" & vbLf & "WORKAXIS Y 0 0 0 0 1 0" & vbLf & "WORKAXIS Z 0 0 0 0 0 1" & vbLf)
         Dim sortie = NouveauDossier()
-        Dim ligne = GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)({"/file=" & Path.GetFullPath("data/schema.xml"), "/dir=" & sortie, "/type=monset"}))
         Try
-            Convertit("", "", 1.0)
+            ConvertitEnLigne("/file=" & Path.GetFullPath("data/schema.xml"), "/dir=" & sortie, "/type=monset")
         Finally
-            ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)({}))
             Directory.Delete(dossier, True)
         End Try
         Assert.Contains("Accrochage9", File.ReadAllText(Path.Combine(sortie, "pivot_ext.ipt")))

@@ -14,6 +14,11 @@ Public Class DemarrageTests
         Assert.Equal(Drawing.Color.FromArgb(255, 0, 255, 0), l.Symbole2D(0).Styles(1).pinceau.Color)
         Assert.True(l.Symbole2D(0).Points2D.Length > 1)
         Assert.Contains("Schéma", CType(Champ(f, "TabControl1"), TabControl).TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+        ' A missing script gets the code's message, and the editor starts on a new document.
+        FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/absent.xml"))
+        Dim textes = Repond(DialogResult.OK, Sub() AppelleSur(f, "InitialiseApplication"))
+        Assert.Contains(textes, Function(t) t.Contains("Problème d'ouverture du script."))
+        Assert.Equal(0, Champ(f, "nbsolides"))
     End Sub
 
     <Fact>

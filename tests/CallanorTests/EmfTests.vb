@@ -45,6 +45,15 @@ Public Class EmfTests
         For Each cote In {({145, 95, 155, 95}), ({155, 95, 155, 105}), ({155, 105, 145, 105}), ({145, 105, 145, 95})}
             Assert.Contains(lignes, Function(l) l.SequenceEqual(cote))
         Next
+        ' G1 drawn with formes.xml: its point (30,30), centre (5,5), is a pixel record at (175, 125).
+        SurUI(Sub()
+                  Dim formes As New EditeurCallanor.Symbole2D.symbol_def, symboles As Array = Champ(f, "Liaisons")(1).Symbole2D
+                  formes.LireFichier(Path.GetFullPath("data/formes.xml"))
+                  symboles.SetValue(formes, 0)
+                  Clic(f, "CopierLeSchemaEMFToolStripMenuItem")
+                  o = CType(Clipboard.GetData(DataFormats.EnhancedMetafile), MemoryStream).ToArray()
+              End Sub)
+        Assert.Contains(Enumerable.Range(0, o.Length \ 4 - 4).Select(Function(k) String.Join(" ", Enumerable.Range(0, 5).Select(Function(j) mot(4 * k + 4 * j)))), Function(t) t = "15 20 175 125 0")
     End Sub
 
 End Class

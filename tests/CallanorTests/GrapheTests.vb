@@ -117,12 +117,24 @@ Public Class GrapheTests
         Assert.Equal(Drawing.Color.Lime.ToArgb(), ecran.GetPixel(gauche + 8, bras.Y).ToArgb())
         ' The same solid clicked twice is ignored: no dialog opens.
         Assert.Empty(Repond(DialogResult.Cancel, Sub() AppelleSur(Champ(f, "TabGraphe"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, bati.X, bati.Y, 0))))
-        Dim couleurD1 As Drawing.Color
+        Dim couleurD1 As Drawing.Color, d2 As String = "", choix As String = ""
         Repond(DialogResult.OK, Sub() AppelleSur(Champ(f, "TabGraphe"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, bras.X, bras.Y, 0)),
                Sub(d)
                    ' A d1 box once marked red turns white again with a number.
                    Champ(d, "TextBoxD1").Text = "x" : Champ(d, "TextBoxD1").Text = "2"
                    couleurD1 = Champ(d, "TextBoxD1").BackColor
+                   ' d1, the ratio, then d1 again: d2 follows d1 × ratio.
+                   For Each saisie In {({"TextBoxD1", "20"}), ({"ScalaireBox", "2"}), ({"TextBoxD1", "10"})}
+                       AppelleSur(Champ(d, saisie(0)), "OnEnter", EventArgs.Empty)
+                       Champ(d, saisie(0)).Text = saisie(1)
+                   Next
+                   d2 = Champ(d, "TextBoxD2").Text
+                   ' The helper window: no movement ticked is a fixed joint.
+                   Clic(d, "Button2")
+                   Dim aide = Forme("choixLiaison")
+                   Champ(aide, "CheckBox1").Checked = True : Champ(aide, "CheckBox1").Checked = False
+                   choix = Champ(aide, "Label1").Text
+                   aide.Close()
                    Champ(d, "TextBox1").Text = "G9"
                    Champ(d, "ComboType").SelectedIndex = 2
                    Clic(d, "Button1")
@@ -134,6 +146,8 @@ Public Class GrapheTests
         Assert.Equal(1, l.s1) : Assert.Equal(0, l.s2)
         Assert.Equal(Drawing.Color.FromArgb(255, 255, 0, 0), l.Symbole2D(0).Styles(1).pinceau.Color)
         Assert.Equal(Drawing.Color.White, couleurD1)
+        Assert.Equal("20", d2)
+        Assert.Equal("Encastrement", choix)
         Assert.Equal(2, Champ(f, "Mode"))
     End Sub
 

@@ -45,13 +45,21 @@ Public Class ImportTests
         Importe(f, "data/assemblage_regles.txt")
         Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")
         ' Mates in the order searched; the suppressed one is left out.
-        Assert.Equal(4, Champ(f, "nbliaisons"))
-        ' Line-line: pivot glissant; cylinder-point: linéaire annulaire; sphere-sphere: rotule; plane-plane: appui plan.
-        Assert.Equal({4, 9, 6, 7}, Enumerable.Range(0, 4).Select(Function(i) CInt(l(i).type)).ToArray())
+        Assert.Equal(6, Champ(f, "nbliaisons"))
+        ' Line-line: pivot glissant; cylinder-point: linéaire annulaire; sphere-sphere: rotule; plane-plane: appui plan;
+        ' plane-cylinder tangent: pivot glissant; in place: encastrement.
+        Assert.Equal({4, 9, 6, 7, 4, 0}, Enumerable.Range(0, 6).Select(Function(i) CInt(l(i).type)).ToArray())
         ' A sub-component counts as its top-level part and takes its parent's colour; names keep their spaces.
-        Assert.Equal({"A", "B", "Sous", "Bras 2", "C"}, Enumerable.Range(0, 5).Select(Function(i) CStr(s(i).nom)).ToArray())
+        Assert.Equal({"A", "B", "Sous", "Bras 2", "C", "Sous2", "D"}, Enumerable.Range(0, 7).Select(Function(i) CStr(s(i).nom)).ToArray())
         Assert.Equal(255, CInt(s(2).b)) : Assert.Equal(0, CInt(s(2).r))
         Assert.Equal("Sous", s(l(1).s1).nom) : Assert.Equal("Bras 2", s(l(1).s2).nom)
+        ' An axis off the coordinate axes keeps its components.
+        Assert.Equal({0.6, 0.8, 0.0}, {CDbl(l(1).v1.x), CDbl(l(1).v1.y), CDbl(l(1).v1.z)})
+        ' The in-place mate leaves the tangent mate's axis (the cylinder's) as it was.
+        Assert.Equal(1.0, l(4).v1.x)
+        ' Its first piece, a sub-component whose parent has no colour, is grey; its second piece, D, is fixed and blue.
+        Assert.Equal(140, CInt(s(5).r))
+        Assert.True(s(6).fixe) : Assert.Equal(255, CInt(s(6).b))
     End Sub
 
 End Class

@@ -68,6 +68,39 @@ Public Class SchemaTests
               End Sub)
         Ouvert(copie)
         Assert.Equal({11, 99}, Enumerable.Range(0, 2).Select(Function(i) CInt(Champ(f, "Liaisons")(i).type)).ToArray())
+        ' A first joint of unknown type leaves the bounds to the others: zoom auto spreads P1 and G1 over the page.
+        Ouvert("data/inconnue.xml")
+        SurUI(Sub()
+                  AppelleSur(f, "rafraichissement")
+                  Clic(f, "AutomatiqueToolStripMenuItem")
+              End Sub)
+        g = Ecran(f, Champ(f, "Liaisons")(1).o) : d = Ecran(f, Champ(f, "Liaisons")(2).o)
+        Assert.InRange(g.X, 0, page.Width) : Assert.InRange(d.X, 0, page.Width)
+        Assert.True(d.X - g.X > 300)
+    End Sub
+
+    <Fact>
+    Public Sub Symbole2D_FormesCalquesEtRelecture()
+        Dim s As New EditeurCallanor.Symbole2D.symbol_def
+        s.LireFichier(Path.GetFullPath("data/formes.xml"))
+        s.echelle = 1
+        Using b As New Drawing.Bitmap(100, 100), g = Drawing.Graphics.FromImage(b)
+            ' All on layer 1, centre (5,5) shown at (50,50): the triangle's top, the ellipse's half-axes (20 and 8), the point.
+            g.Clear(Drawing.Color.White)
+            s.Display(g, 50, 50, False)
+            For Each p In {New Drawing.Point(45, 35), New Drawing.Point(65, 45), New Drawing.Point(45, 53), New Drawing.Point(75, 75)}
+                Assert.NotEqual(Drawing.Color.White.ToArgb(), b.GetPixel(p.X, p.Y).ToArgb())
+            Next
+            ' A point whose raw position is the display position moves like the others: (30,30) - (5,5) + (30,30).
+            s.Display(g, 30, 30, False)
+            Assert.Equal(55.0F, s.Points2DFinal(6).x)
+        End Using
+        ' Read again, a symbol has only its own attachment points; a file of another kind is refused and the editor goes on.
+        s.LireFichier(Path.GetFullPath("images/pivot_0.xml"))
+        s.LireFichier(Path.GetFullPath("images/pivot_0.xml"))
+        Assert.Equal(3, s.pointaccroche.Length)
+        Dim textes = Repond(DialogResult.OK, Sub() s.LireFichier(Path.GetFullPath("data/autre.xml")))
+        Assert.Contains(textes, Function(t) t.Contains("Fichier symbole incompatible"))
     End Sub
 
     <Fact>
@@ -138,11 +171,21 @@ Public Class SchemaTests
         Assert.Equal(4, piston.Length)
         Assert.Equal(1, piston(2).indexliaison) : Assert.Equal(2, piston(2).indexpacc)
         Assert.Equal(2, piston(3).indexliaison)
-        ' P1's side 2 (Bras) to H1's side 1 (Bati): two solids, CEC 2 (Bati) is kept with Bras' line.
-        Dim textes = Repond(DialogResult.Cancel, Sub()
-                                                 AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 0, 2).X, Accroche(f, 0, 2).Y, 0))
-                                                 AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 3, 0).X, Accroche(f, 3, 0).Y, 0))
-                                             End Sub)
+        ' P1's side 2 (Bras) to H1's side 1 (Bati): two solids. Closing the question, or Escape, merges nothing;
+        ' CEC 2 (Bati) is kept with Bras' line.
+        Dim trace As Action = Sub()
+                                  AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 0, 2).X, Accroche(f, 0, 2).Y, 0))
+                                  AppelleSur(Champ(f, "TabPageSchema2D"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, Accroche(f, 3, 0).X, Accroche(f, 3, 0).Y, 0))
+                              End Sub
+        Dim echap As DialogResult
+        Repond(DialogResult.Cancel, trace)
+        Repond(DialogResult.Abort, trace, Sub(d)
+                                              AppelleSur(d, "ProcessDialogKey", Keys.Escape)
+                                              echap = d.DialogResult
+                                          End Sub)
+        Assert.Equal(DialogResult.Abort, echap)
+        Assert.Equal(3, Champ(f, "nbsolides"))
+        Dim textes = Repond(DialogResult.No, trace)
         Assert.Single(textes)
         Assert.Equal(2, Champ(f, "nbsolides"))
         Dim s = Champ(f, "Solides"), l = Champ(f, "Liaisons")

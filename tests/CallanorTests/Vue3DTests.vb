@@ -50,4 +50,36 @@ Public Class Vue3DTests
         Assert.Equal("Voir le schéma 3D", Champ(f, "VoirLeSchéma3DToolStripMenuItem").Text)
     End Sub
 
+    <Fact>
+    Public Sub Triangles_EmplacementsCouleursEtTampon()
+        Dim f = Ouvert("data/quatre_solides.xml")
+        Dim v As New EditeurCallanor.viewerdirect3d.visionneuse
+        Try
+            Assert.True(v.InitializeGraphics())
+            Dim n As Integer = Champ(v, "nbretri"), sommets As Array = Champ(v, "vertexBuffer").Data
+            ' D, in slot 4, holds L1's anchor and its two linked points; its rods, drawn last, are in its colour.
+            Assert.Equal("3", CStr(Champ(v, "listenbliaisonsolide")(4)))
+            Assert.Equal(&HFF, CInt(sommets(3 * n - 1).Color))
+            ' L1's v2 along z alone and the vertical rod from Q1 to Q2 give no NaN.
+            For k = 0 To 3 * n - 1
+                Assert.False(Single.IsNaN(sommets(k).X) Or Single.IsNaN(sommets(k).Y) Or Single.IsNaN(sommets(k).Z), "sommet " & k)
+            Next
+        Finally
+            v.Dispose()
+        End Try
+        ' Seventy joints of type 5, the largest, and their rods fit in the buffer.
+        Dim liaisons As Array = Champ(f, "Liaisons")
+        For i = 0 To 69
+            Dim l = liaisons(0) : l.type = 5 : liaisons(i) = l
+        Next
+        FixeChamp(f.GetType(), f, "nbliaisons", 70)
+        Dim w As New EditeurCallanor.viewerdirect3d.visionneuse
+        Try
+            Assert.True(w.InitializeGraphics())
+            Assert.True(Champ(w, "nbretri") > 33333)
+        Finally
+            w.Dispose()
+        End Try
+    End Sub
+
 End Class

@@ -127,10 +127,8 @@ Namespace viewerdirect3d
 
         Public Sub OnCreateDevice(ByVal sender As Object, ByVal e As EventArgs)
             Dim dev As Device = CType(sender, Device)
-            ' The buffer holds 100000 vertices, which is 33333 whole triangles, and everything
-            ' OnCreateVertexBuffer writes must fit in it. Example: a single type 5 joint takes 264
-            ' + 240 + 24 = 528 triangles, or 1584 vertices.
-            vertexBuffer = New VertexBuffer(GetType(CustomVertex.PositionNormalColored), 100000, dev, Usage.None, CustomVertex.PositionNormalColored.Format, Pool.Default)
+            ' Everything OnCreateVertexBuffer writes must fit in the buffer, sized by TailleBuffer.
+            vertexBuffer = New VertexBuffer(GetType(CustomVertex.PositionNormalColored), TailleBuffer(), dev, Usage.None, CustomVertex.PositionNormalColored.Format, Pool.Default)
             ' The Created handler runs this fill again whenever Direct3D recreates the buffer.
             AddHandler vertexBuffer.Created, AddressOf OnCreateVertexBuffer
             OnCreateVertexBuffer(vertexBuffer, Nothing)
@@ -139,6 +137,15 @@ Namespace viewerdirect3d
             zoommanuinit = -5
             zoommanu = -5
         End Sub
+
+        ''' <summary>
+        ''' Vertices for the scene, at least 100000: a joint takes at most 528 triangles (type 5:
+        ''' 264 + 240 + 24), a rod 16, with one rod per anchor at most (two anchors a joint, one a
+        ''' linked point), and the normals loop reads one triangle more.
+        ''' </summary>
+        Private Function TailleBuffer() As Integer
+            Return Math.Max(100000, 3 * (528 * MainForm.nbliaisons + 16 * (2 * MainForm.nbliaisons + MainForm.ListePointsLies.longueur) + 1))
+        End Function
 
         Public Sub OnResetDevice(ByVal sender As Object, ByVal e As EventArgs)
             Dim dev As Device = CType(sender, Device)
@@ -1072,10 +1079,23 @@ Namespace viewerdirect3d
 
                         ' From here to the end of this joint, cosalpha through sinbeta hold v2's
                         ' orientation, not v1's.
-                        sinbeta = z1 / lp
-                        cosbeta = l / lp
-                        cosalpha = x1 / l
-                        sinalpha = y1 / l
+                        ' As for v1: a zero v2 keeps the identity, and a v2 along z alone alpha 0.
+                        If lp = 0 Then
+                            cosalpha = 1
+                            sinalpha = 0
+                            cosbeta = 1
+                            sinbeta = 0
+                        ElseIf l = 0 Then
+                            cosalpha = 1
+                            sinalpha = 0
+                            cosbeta = 0
+                            sinbeta = z1 / lp
+                        Else
+                            sinbeta = z1 / lp
+                            cosbeta = l / lp
+                            cosalpha = x1 / l
+                            sinalpha = y1 / l
+                        End If
 
                         For k = 1 To 2
                             xinit = 2 * longueur
@@ -1533,7 +1553,7 @@ suivant:
             ' facteurechelle applies.
             For i = 0 To MainForm.nbsolides - 1
                 If MainForm.Solides(i).nom <> "" Then
-                    Dim cppl As Integer
+                    Dim cppl As Integer = 0
                     For j = 0 To MainForm.ListePointsLies.longueur - 1
                         ' Points with no solid name are left out.
                         If MainForm.ListePointsLies.liste(j).nom_solide = "" Then
@@ -1541,11 +1561,13 @@ suivant:
                         ElseIf MainForm.ListePointsLies.liste(j).nom_solide = MainForm.Solides(i).nom Then
                             ' The slot is looked up by name, and if a name repeats, the last match
                             ' wins.
-                            For k = 1 To MainForm.nbliaisons + 1
+                            For k = 1 To MainForm.nbsolides
                                 If MainForm.Solides(i).nom = listenomsolide(k) Then
                                     cppl = k
                                 End If
                             Next
+                            ' A solid that no joint anchors has no slot: its points make no rod.
+                            If cppl = 0 Then Continue For
                             For k = 1 To 2
                                 zfinal = MainForm.ListePointsLies.liste(j).position.z
                                 xfinal = MainForm.ListePointsLies.liste(j).position.x
@@ -1569,7 +1591,7 @@ suivant:
 
                 If listenomsolide(i) <> "" Then
 
-                    For j = 0 To MainForm.nbliaisons
+                    For j = 0 To MainForm.nbsolides - 1
                         If MainForm.Solides(j).nom = listenomsolide(i) Then
                             ' Same byte order as couleurs1 in the joint loop.
                             couleurs1 = RGB(MainForm.Solides(j).b, MainForm.Solides(j).g, MainForm.Solides(j).r)
@@ -1632,12 +1654,24 @@ suivant:
                             ' cosalpha 0 and sinalpha 1. The transform below then sends local x to
                             ' (0, 0.6, 0.8), and times der 5 that lands on (0,3,4). The leading
                             ' minus cancels the -sinbeta that the shared transform puts on z.
-                            sinbeta = -(derk_ - derj_) / der
-                            ' cosbeta is the share of the rod length that lies in the XY plane.
-                            ' cosalpha and sinalpha then split that share into x and y.
-                            cosbeta = Math.Sqrt(Math.Pow(derg - derf, 2) + Math.Pow(deri_ - derh, 2)) / der
-                            cosalpha = (derg - derf) / (der * cosbeta)
-                            sinalpha = (deri_ - derh) / (der * cosbeta)
+                            ' Anchors that coincide keep the identity, and a vertical rod alpha 0, as
+                            ' for v1 above.
+                            If der = 0 Then
+                                sinbeta = 0
+                                cosbeta = 1
+                            Else
+                                sinbeta = -(derk_ - derj_) / der
+                                ' cosbeta is the share of the rod length that lies in the XY plane.
+                                ' cosalpha and sinalpha then split that share into x and y.
+                                cosbeta = Math.Sqrt(Math.Pow(derg - derf, 2) + Math.Pow(deri_ - derh, 2)) / der
+                            End If
+                            If der * cosbeta = 0 Then
+                                cosalpha = 1
+                                sinalpha = 0
+                            Else
+                                cosalpha = (derg - derf) / (der * cosbeta)
+                                sinalpha = (deri_ - derh) / (der * cosbeta)
+                            End If
 
                             Dim angle, rayon As Single
                             ' Eight sides at steps of 2π/7. At k = 7 rayon reaches 2π, which
@@ -1795,7 +1829,10 @@ suivant:
             ' is public, and a value set above 50 would keep climbing without ever triggering one.
             CptMajVerts += 1
             If CptMajVerts = 50 Then
-                vertexBuffer = New VertexBuffer(GetType(CustomVertex.PositionNormalColored), 100000, device, Usage.None, CustomVertex.PositionNormalColored.Format, Pool.Default)
+                ' The buffer replaced is released with its handler.
+                RemoveHandler vertexBuffer.Created, AddressOf OnCreateVertexBuffer
+                vertexBuffer.Dispose()
+                vertexBuffer = New VertexBuffer(GetType(CustomVertex.PositionNormalColored), TailleBuffer(), device, Usage.None, CustomVertex.PositionNormalColored.Format, Pool.Default)
                 AddHandler vertexBuffer.Created, AddressOf OnCreateVertexBuffer
                 Me.OnCreateVertexBuffer(vertexBuffer, Nothing)
                 CptMajVerts = 0
