@@ -391,17 +391,9 @@ Public Class Symbole2D
                         End If
                         formgraphics.DrawRectangle(pinceau, x1, y1, Math.Abs(x2 - x1), Math.Abs(y2 - y1))
 
-                    Case symbole2d.shapetypes.quadrilatere
-                        ReDim points(3)
-                        For i = 0 To 3
-                            points(i).X = Points2DFinal(Couches(layer, j).offset(i)).x
-                            points(i).Y = Points2DFinal(Couches(layer, j).offset(i)).y
-                        Next
-                        formgraphics.DrawPolygon(pinceau, points)
-
-                    Case symbole2d.shapetypes.triangle
-                        ReDim points(2)
-                        For i = 0 To 2
+                    Case symbole2d.shapetypes.quadrilatere, symbole2d.shapetypes.triangle
+                        ReDim points(If(Couches(layer, j).type = symbole2d.shapetypes.triangle, 2, 3))
+                        For i = 0 To UBound(points)
                             points(i).X = Points2DFinal(Couches(layer, j).offset(i)).x
                             points(i).Y = Points2DFinal(Couches(layer, j).offset(i)).y
                         Next

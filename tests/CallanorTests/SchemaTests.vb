@@ -39,6 +39,10 @@ Public Class SchemaTests
         Assert.Equal(1, Champ(f, "PlanSchema"))
         Assert.Equal("Plan YZ", Champ(f, "ToolStripStatusLabel2").Text)
         Assert.True(Champ(f, "imageyz").Visible) : Assert.False(Champ(f, "imagexy").Visible)
+        ' In plane XZ, G1's symbol is drawn where its point (x, z) lies.
+        SurUI(Sub() Clic(f, "PlanXZToolStripMenuItem"))
+        Dim g1 = Champ(f, "Liaisons")(1), s = g1.Symbole2D(g1.IndexSymboleAffiche)
+        Assert.Equal(Ecran(f, g1.o), New Drawing.Point(s.x0, s.y0))
         SurUI(Sub() Clic(f, "PlanXYToolStripMenuItem"))
         SurUI(Sub() Clic(f, "ZoomToolStripMenuItem1"))
         Assert.Equal(1.1F, Champ(f, "EchSchema2D"), 4)

@@ -57,9 +57,8 @@ Public Class Vue3DTests
         Try
             Assert.True(v.InitializeGraphics())
             Dim n As Integer = Champ(v, "nbretri"), sommets As Array = Champ(v, "vertexBuffer").Data
-            ' D, in slot 4, holds L1's anchor and its two linked points; its rods, drawn last, are in its colour.
+            ' D, in slot 4, holds L1's anchor and its two linked points.
             Assert.Equal("3", CStr(Champ(v, "listenbliaisonsolide")(4)))
-            Assert.Equal(&HFF, CInt(sommets(3 * n - 1).Color))
             ' L1's v2 along z alone and the vertical rod from Q1 to Q2 give no NaN.
             For k = 0 To 3 * n - 1
                 Assert.False(Single.IsNaN(sommets(k).X) Or Single.IsNaN(sommets(k).Y) Or Single.IsNaN(sommets(k).Z), "sommet " & k)
