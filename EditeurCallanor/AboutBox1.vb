@@ -7,10 +7,7 @@ Public NotInheritable Class AboutBox1
 
 #End Region
 
-    ''' <summary>
-    ''' This handler has no Handles clause. Button1 closes the dialog through its DialogResult.
-    ''' </summary>
-    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
     End Sub
 

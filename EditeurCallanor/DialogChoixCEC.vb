@@ -3,7 +3,7 @@ Public Class DialogChoixCEC
     ''' <summary>
     ''' Choosing class 1 returns OK, overriding the designer's Yes.
     ''' </summary>
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCEC1.Click
+    Private Sub ButtonCEC1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCEC1.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
@@ -11,7 +11,7 @@ Public Class DialogChoixCEC
     ''' <summary>
     ''' Choosing class 2 returns the designer's No: Cancel, from the close box, chooses nothing.
     ''' </summary>
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCEC2.Click
+    Private Sub ButtonCEC2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCEC2.Click
         Me.DialogResult = Windows.Forms.DialogResult.No
         Me.Close()
     End Sub

@@ -53,7 +53,7 @@ Public Class DialogLiaison
                 GroupVecteur1.Enabled = True
         End Select
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAxe2.SelectedIndexChanged
+    Private Sub ComboAxe2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboAxe2.SelectedIndexChanged
         Select Case ComboAxe2.SelectedIndex
             Case 0
                 If Axe2XBox.Text = "0" Then Axe2XBox.Text = "1"

@@ -323,7 +323,7 @@ Partial Public Class MainForm
         Return base
     End Function
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim ModModeleur As String
         ModModeleur = ComboModeleur.Text
         Select Case ModModeleur
@@ -611,7 +611,7 @@ Partial Public Class MainForm
 
 #End Region
 
-    Private Sub TabPage4_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabGraphe.Paint
+    Private Sub TabGraphe_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabGraphe.Paint
         ' FormLoaded keeps paint and resize from running before the form and buffers are set up.
         If FormLoaded Then
             MyBase.OnPaint(e)
@@ -623,7 +623,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGraphe.Resize
+    Private Sub TabGraphe_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGraphe.Resize
         If FormLoaded Then
             ' The buffer is reallocated to the new page size, except when minimized, when the size
             ' is zero.
@@ -635,7 +635,7 @@ Partial Public Class MainForm
 
 #Region "Fonction de pilotage du graphe avec la souris"
 
-    Private Sub TabPage4_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseClick
+    Private Sub TabGraphe_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim i, j As Integer
             If Mode = 2 Then
@@ -691,7 +691,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseDown
+    Private Sub TabGraphe_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseDown
         Dim i As Integer
         ' Dragging can start only from the idle mode. The first solid hit in index order is the
         ' one moved.
@@ -708,13 +708,13 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseUp
+    Private Sub TabGraphe_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseUp
         If Mode = 1 Then
             ModeInactif()
         End If
     End Sub
 
-    Private Sub TabPage4_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseMove
+    Private Sub TabGraphe_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseMove
         Dim i As Integer
         If Mode = 1 Then
             Solides(Solide_MouseDown).NewRenderPosition(e.X, e.Y)
@@ -732,7 +732,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TabPage4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGraphe.MouseLeave
+    Private Sub TabGraphe_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGraphe.MouseLeave
         ' Leaving the page cancels any drag or joint creation in progress.
         ModeInactif()
         RenduGraphe()

@@ -146,7 +146,7 @@ Partial Public Class MainForm
     End Sub
 
     'Procédure de redimensionnement de la fenêtre
-    Private Sub TabPage1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageSchema2D.Resize
+    Private Sub TabPageSchema2D_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageSchema2D.Resize
 
         CalculeEchSchema2D() 'on en profite pour recalculer l'échantillonage
 
@@ -253,7 +253,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub TabPage1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageSchema2D.Enter
+    Private Sub TabPageSchema2D_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageSchema2D.Enter
 
         rafraichissement()
 
@@ -385,7 +385,7 @@ Partial Public Class MainForm
     ''' Appui dans le schéma : sur une liaison en mode inactif, commence son déplacement (mode 2) ;
     ''' en mode translation, commence le glissement de la vue.
     ''' </summary>
-    Private Sub callanorc_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, TabPageSchema2D.MouseDown
+    Private Sub MainForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, TabPageSchema2D.MouseDown
         If Ongl2D Or e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         If SchemaMode = SchemaModes.Inactif Then
             surliaison = QuelleLiaisonSurSchema(e.X, e.Y)
@@ -401,7 +401,7 @@ Partial Public Class MainForm
     ''' Clic dans le schéma selon le mode : tourner ou effacer une liaison, poser la liaison
     ''' préparée avec deux nouveaux solides, ou tracer un solide point après point.
     ''' </summary>
-    Private Sub callanorc_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick, TabPageSchema2D.MouseClick
+    Private Sub MainForm_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick, TabPageSchema2D.MouseClick
         Dim i As Integer
         If Ongl2D Or e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         Select Case SchemaMode

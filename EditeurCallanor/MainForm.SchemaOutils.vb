@@ -101,7 +101,7 @@ Partial Public Class MainForm
     ''' Dispatches on SchemaMode: 2 drags a joint, 100 to 113 places a new joint, 4 moves the
     ''' reticle or traces an axis, and 5 pans. The coordinate boxes are updated in every mode.
     ''' </summary>
-    Private Sub callanorc_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, TabPageSchema2D.MouseMove
+    Private Sub MainForm_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, TabPageSchema2D.MouseMove
         Dim mongraph As Graphics = TabPageSchema2D.CreateGraphics ' pour le tracé
         Dim mapos As coord
         Dim i, j, deltax, deltay As Integer
@@ -272,7 +272,7 @@ Partial Public Class MainForm
         Me.rota = False
         Me.change_schema2D_Mode(0, "Inactif.")
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         If Me.SchemaMode = 3 Then
             change_schema2D_Mode(0, "Inactif.")
         Else
@@ -283,7 +283,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' A second click while in mode 1 returns to the inactive mode.
     ''' </summary>
-    Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
         If Me.SchemaMode = 1 Then
             change_schema2D_Mode(0, "Inactif")
         Else
@@ -410,15 +410,15 @@ Partial Public Class MainForm
             Me.PictureBox1.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
-    Private Sub PictureBox2_MouseHover1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseHover, PictureBox2.MouseHover, PictureBox3.MouseHover, PictureBox4.MouseHover, PictureBox5.MouseHover, PictureBox6.MouseHover, PictureBox7.MouseHover, PictureBox8.MouseHover, PictureBox9.MouseHover, PictureBox10.MouseHover, PictureBox11.MouseHover
+    Private Sub PictureBox_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseHover, PictureBox2.MouseHover, PictureBox3.MouseHover, PictureBox4.MouseHover, PictureBox5.MouseHover, PictureBox6.MouseHover, PictureBox7.MouseHover, PictureBox8.MouseHover, PictureBox9.MouseHover, PictureBox10.MouseHover, PictureBox11.MouseHover
         sender.BorderStyle = BorderStyle.Fixed3D
     End Sub
-    Private Sub PictureBox2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
+    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         sender.BorderStyle = BorderStyle.FixedSingle
         change_schema2D_Mode(102, "Cliquer pour poser un pivot")
         CreeLiaison(TypesLiaisons.Pivot)
     End Sub
-    Private Sub PictureBox2_MouseLeave1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseLeave
+    Private Sub PictureBox2_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseLeave
         If Me.SchemaMode <> 102 Then
             Me.PictureBox2.BorderStyle = BorderStyle.None
         Else
@@ -534,7 +534,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub PictureBox6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.Click
+    Private Sub PictureBox6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.Click
         change_schema2D_Mode(107, "Cliquer pour poser une rotule")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Rotule)

@@ -1960,7 +1960,7 @@ suivant:
         ''' Every press records its position. Pan and zoom both measure from that point, so a
         ''' right-drag's zoom also uses dplctyinit.
         ''' </summary>
-        Private Sub Textures_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        Private Sub visionneuse_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
             dplctxinit = e.X
             dplctyinit = e.Y
             If e.Button = MouseButtons.Left Then
@@ -1977,7 +1977,7 @@ suivant:
         End Sub
 
 
-        Private Sub Textures_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+        Private Sub visionneuse_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
             If clicencours Then
                 ' The pan is the offset from the press point, scaled by the camera distance. It is
                 ' not added to an earlier pan, so each new left-drag starts again from the centre.
@@ -2006,7 +2006,7 @@ suivant:
         ''' Each button clears only its own mode, so modes overlap while several buttons are held
         ''' together.
         ''' </summary>
-        Private Sub Textures_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+        Private Sub visionneuse_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
             If e.Button = MouseButtons.Left Then
                 clicencours = False
             End If
