@@ -409,9 +409,9 @@ Namespace viewerdirect3d
                                 listecoordsolide(numsolide2, listenbliaisonsolide(numsolide2), k, 3) = MainForm.Liaisons(i).o.z * facteurechelle
                             Next
 
-                            xinit = -0.045 * Math.Cos(angle + CDbl(Math.PI) / 2) * Math.Sin(rayon) + largeur
-                            yinit = 0.045 * Math.Sin(angle + CDbl(Math.PI) / 2)
-                            zinit = 0.045 * Math.Cos(angle + CDbl(Math.PI) / 2) * Math.Cos(rayon)
+                            xinit = -0.045 * Math.Cos(angle + Math.PI / 2) * Math.Sin(rayon) + largeur
+                            yinit = 0.045 * Math.Sin(angle + Math.PI / 2)
+                            zinit = 0.045 * Math.Cos(angle + Math.PI / 2) * Math.Cos(rayon)
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -420,9 +420,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3).Color = CInt(couleurs2)
 
-                            xinit = -0.045 * Math.Cos(angle + pasangle + CDbl(Math.PI) / 2) * Math.Sin(rayon) + largeur
-                            yinit = 0.045 * Math.Sin(angle + pasangle + CDbl(Math.PI) / 2)
-                            zinit = 0.045 * Math.Cos(angle + pasangle + CDbl(Math.PI) / 2) * Math.Cos(rayon)
+                            xinit = -0.045 * Math.Cos(angle + pasangle + Math.PI / 2) * Math.Sin(rayon) + largeur
+                            yinit = 0.045 * Math.Sin(angle + pasangle + Math.PI / 2)
+                            zinit = 0.045 * Math.Cos(angle + pasangle + Math.PI / 2) * Math.Cos(rayon)
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -431,9 +431,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3 + 1).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3 + 1).Color = CInt(couleurs2)
 
-                            xinit = -0.045 * Math.Cos(angle + CDbl(Math.PI) / 2) * Math.Sin(rayon + a0) + largeur
-                            yinit = 0.045 * Math.Sin(angle + CDbl(Math.PI) / 2)
-                            zinit = 0.045 * (Math.Cos(angle + CDbl(Math.PI) / 2) * Math.Cos(rayon + a0))
+                            xinit = -0.045 * Math.Cos(angle + Math.PI / 2) * Math.Sin(rayon + a0) + largeur
+                            yinit = 0.045 * Math.Sin(angle + Math.PI / 2)
+                            zinit = 0.045 * (Math.Cos(angle + Math.PI / 2) * Math.Cos(rayon + a0))
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -443,9 +443,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3 + 2).Color = CInt(couleurs2)
                             nbretri = nbretri + 1
 
-                            xinit = -0.045 * Math.Cos(angle + CDbl(Math.PI) / 2) * Math.Sin(rayon + a0) + largeur
-                            yinit = 0.045 * Math.Sin(angle + CDbl(Math.PI) / 2)
-                            zinit = 0.045 * (Math.Cos(angle + CDbl(Math.PI) / 2) * Math.Cos(rayon + a0))
+                            xinit = -0.045 * Math.Cos(angle + Math.PI / 2) * Math.Sin(rayon + a0) + largeur
+                            yinit = 0.045 * Math.Sin(angle + Math.PI / 2)
+                            zinit = 0.045 * (Math.Cos(angle + Math.PI / 2) * Math.Cos(rayon + a0))
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -454,9 +454,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3).Color = CInt(couleurs2)
 
-                            xinit = -0.045 * Math.Cos(angle + pasangle + CDbl(Math.PI) / 2) * Math.Sin(rayon + a0) + largeur
-                            yinit = 0.045 * Math.Sin(angle + pasangle + CDbl(Math.PI) / 2)
-                            zinit = 0.045 * (Math.Cos(angle + pasangle + CDbl(Math.PI) / 2) * Math.Cos(rayon + a0))
+                            xinit = -0.045 * Math.Cos(angle + pasangle + Math.PI / 2) * Math.Sin(rayon + a0) + largeur
+                            yinit = 0.045 * Math.Sin(angle + pasangle + Math.PI / 2)
+                            zinit = 0.045 * (Math.Cos(angle + pasangle + Math.PI / 2) * Math.Cos(rayon + a0))
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -465,9 +465,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3 + 1).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3 + 1).Color = CInt(couleurs2)
 
-                            xinit = -0.045 * Math.Cos(angle + pasangle + CDbl(Math.PI) / 2) * Math.Sin(rayon) + largeur
-                            yinit = 0.045 * Math.Sin(angle + pasangle + CDbl(Math.PI) / 2)
-                            zinit = 0.045 * Math.Cos(angle + pasangle + CDbl(Math.PI) / 2) * Math.Cos(rayon)
+                            xinit = -0.045 * Math.Cos(angle + pasangle + Math.PI / 2) * Math.Sin(rayon) + largeur
+                            yinit = 0.045 * Math.Sin(angle + pasangle + Math.PI / 2)
+                            zinit = 0.045 * Math.Cos(angle + pasangle + Math.PI / 2) * Math.Cos(rayon)
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -501,9 +501,9 @@ Namespace viewerdirect3d
                         For k = 1 To 10
                             largeur = Math.PI / (2 * 10)
                             hauteur = Math.PI * k / 2 / 10
-                            xinit = -0.07 * Math.Cos(hauteur - CDbl(Math.PI) / 2) * Math.Sin(rayon)
-                            yinit = 0.07 * Math.Sin(hauteur - CDbl(Math.PI) / 2)
-                            zinit = 0.07 * Math.Cos(hauteur - CDbl(Math.PI) / 2) * Math.Cos(rayon)
+                            xinit = -0.07 * Math.Cos(hauteur - Math.PI / 2) * Math.Sin(rayon)
+                            yinit = 0.07 * Math.Sin(hauteur - Math.PI / 2)
+                            zinit = 0.07 * Math.Cos(hauteur - Math.PI / 2) * Math.Cos(rayon)
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -512,9 +512,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3).Color = CInt(couleurs1)
 
-                            xinit = -0.07 * Math.Cos(hauteur + largeur - CDbl(Math.PI) / 2) * Math.Sin(rayon)
-                            yinit = 0.07 * Math.Sin(hauteur + largeur - CDbl(Math.PI) / 2)
-                            zinit = 0.07 * Math.Cos(hauteur + largeur - CDbl(Math.PI) / 2) * Math.Cos(rayon)
+                            xinit = -0.07 * Math.Cos(hauteur + largeur - Math.PI / 2) * Math.Sin(rayon)
+                            yinit = 0.07 * Math.Sin(hauteur + largeur - Math.PI / 2)
+                            zinit = 0.07 * Math.Cos(hauteur + largeur - Math.PI / 2) * Math.Cos(rayon)
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -523,9 +523,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3 + 1).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3 + 1).Color = CInt(couleurs1)
 
-                            xinit = -0.07 * Math.Cos(hauteur - CDbl(Math.PI) / 2) * Math.Sin(rayon + angle)
-                            yinit = 0.07 * Math.Sin(hauteur - CDbl(Math.PI) / 2)
-                            zinit = 0.07 * (Math.Cos(hauteur - CDbl(Math.PI) / 2) * Math.Cos(rayon + angle))
+                            xinit = -0.07 * Math.Cos(hauteur - Math.PI / 2) * Math.Sin(rayon + angle)
+                            yinit = 0.07 * Math.Sin(hauteur - Math.PI / 2)
+                            zinit = 0.07 * (Math.Cos(hauteur - Math.PI / 2) * Math.Cos(rayon + angle))
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -535,9 +535,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3 + 2).Color = CInt(couleurs1)
                             nbretri = nbretri + 1
 
-                            xinit = -0.07 * Math.Cos(hauteur - CDbl(Math.PI) / 2) * Math.Sin(rayon + angle)
-                            yinit = 0.07 * Math.Sin(hauteur - CDbl(Math.PI) / 2)
-                            zinit = 0.07 * (Math.Cos(hauteur - CDbl(Math.PI) / 2) * Math.Cos(rayon + angle))
+                            xinit = -0.07 * Math.Cos(hauteur - Math.PI / 2) * Math.Sin(rayon + angle)
+                            yinit = 0.07 * Math.Sin(hauteur - Math.PI / 2)
+                            zinit = 0.07 * (Math.Cos(hauteur - Math.PI / 2) * Math.Cos(rayon + angle))
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -546,9 +546,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3).Color = CInt(couleurs1)
 
-                            xinit = -0.07 * Math.Cos(hauteur + largeur - CDbl(Math.PI) / 2) * Math.Sin(rayon + angle)
-                            yinit = 0.07 * Math.Sin(hauteur + largeur - CDbl(Math.PI) / 2)
-                            zinit = 0.07 * (Math.Cos(hauteur + largeur - CDbl(Math.PI) / 2) * Math.Cos(rayon + angle))
+                            xinit = -0.07 * Math.Cos(hauteur + largeur - Math.PI / 2) * Math.Sin(rayon + angle)
+                            yinit = 0.07 * Math.Sin(hauteur + largeur - Math.PI / 2)
+                            zinit = 0.07 * (Math.Cos(hauteur + largeur - Math.PI / 2) * Math.Cos(rayon + angle))
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -557,9 +557,9 @@ Namespace viewerdirect3d
                             bufferdata(nbretri * 3 + 1).Z = zfinal + MainForm.Liaisons(i).o.z * facteurechelle
                             bufferdata(nbretri * 3 + 1).Color = CInt(couleurs1)
 
-                            xinit = -0.07 * Math.Cos(hauteur + largeur - CDbl(Math.PI) / 2) * Math.Sin(rayon)
-                            yinit = 0.07 * Math.Sin(hauteur + largeur - CDbl(Math.PI) / 2)
-                            zinit = 0.07 * Math.Cos(hauteur + largeur - CDbl(Math.PI) / 2) * Math.Cos(rayon)
+                            xinit = -0.07 * Math.Cos(hauteur + largeur - Math.PI / 2) * Math.Sin(rayon)
+                            yinit = 0.07 * Math.Sin(hauteur + largeur - Math.PI / 2)
+                            zinit = 0.07 * Math.Cos(hauteur + largeur - Math.PI / 2) * Math.Cos(rayon)
                             zfinal = cosbeta * zinit - sinbeta * xinit
                             xfinal = cosalpha * (sinbeta * zinit + cosbeta * xinit) - sinalpha * yinit
                             yfinal = sinalpha * (sinbeta * zinit + cosbeta * xinit) + cosalpha * yinit
@@ -1382,7 +1382,7 @@ Namespace viewerdirect3d
                     Dim angle, rayon As Single
 
                     For j = 0 To 4
-                        angle = CDbl(Math.PI) / 2
+                        angle = Math.PI / 2
                         rayon = (2 * Math.PI * j) / 4 + Math.PI / 4
 
                         xinit = -0.1
@@ -1471,7 +1471,7 @@ Namespace viewerdirect3d
                     ' rayon + π/2, in solid 1's colour. Each side is 0.05 * √2, about 0.071,
                     ' across. Each loop makes 10 triangles, 20 in all.
                     For j = 0 To 4
-                        angle = CDbl(Math.PI) / 2
+                        angle = Math.PI / 2
                         rayon = (2 * Math.PI * j) / 4 + Math.PI / 4
 
                         xinit = -0.1
