@@ -49,7 +49,7 @@ Partial Public Class MainForm
 
         ' BACKGROUND is written only when both a layout and a file name are set. This is the same
         ' test AmorceDocument uses before loading the image.
-        If Doc_Prop.image_layout <> 0 Then
+        If Doc_Prop.image_layout <> imagelayouts.none Then
             If Doc_Prop.image_filename <> "" Then
                 tmpNode = xmlDoc.CreateElement("BACKGROUND")
                 tmpNode.InnerText = Doc_Prop.image_filename
@@ -108,7 +108,7 @@ Partial Public Class MainForm
             childChildNode = xmlDoc.CreateElement("LIAISON")
             childChildNode.SetAttribute("NAME", Liaisons(i).nom)
             ' Only internal type 11 carries the scalar and diameter parameters.
-            If Liaisons(i).type = 11 Then
+            If Liaisons(i).type = TypesLiaisons.TPR Then
                 ' Str always writes a period as decimal separator, whatever the locale, and puts a
                 ' leading space before non-negative numbers.
                 childChildNode.SetAttribute("SCALAR_PARAM", Str(Liaisons(i).param))
@@ -478,7 +478,7 @@ Partial Public Class MainForm
     Public Sub AmorceDocument()
         ' Layout codes 1 to 5 used by RenduGraphe follow this order: code n is element n - 1.
         Dim layout() As Windows.Forms.ImageLayout = {Windows.Forms.ImageLayout.Center, Windows.Forms.ImageLayout.None, Windows.Forms.ImageLayout.Stretch, Windows.Forms.ImageLayout.Tile, Windows.Forms.ImageLayout.Zoom}
-        If Doc_Prop.image_layout <> 0 Then
+        If Doc_Prop.image_layout <> imagelayouts.none Then
             If Doc_Prop.image_filename <> "" Then
                 Try
                     ImageDeFond = CType(Image.FromFile(Doc_Prop.image_filename), Bitmap)
@@ -489,7 +489,7 @@ Partial Public Class MainForm
                     Dim im As String = Doc_Prop.image_filename
                     Dim ly As Integer = Doc_Prop.image_layout
                     Doc_Prop.image_filename = ""
-                    Doc_Prop.image_layout = 0
+                    Doc_Prop.image_layout = imagelayouts.none
                     Dim rep As MsgBoxResult = MsgBox("L'image de fond " & im & " n'a pas pu être lue." & vbCr & "Voulez-vous rechercher manuellement ce fichier ?", MsgBoxStyle.YesNo, "Erreur de fichier")
                     If rep = MsgBoxResult.Yes Then
                         If DialogProp.OpenImageDialog.ShowDialog() = DialogResult.OK Then
@@ -520,9 +520,9 @@ Partial Public Class MainForm
         sx = TabGraphe.Width
         sy = TabGraphe.Height
 
-        If Doc_Prop.image_layout <> 0 Then
+        If Doc_Prop.image_layout <> imagelayouts.none Then
             Select Case Doc_Prop.image_layout
-                Case 1 'centre
+                Case imagelayouts.center 'centre
                     DrawingArea.Clear(Color.White)
                     rect.X = CInt((sx - ImageDeFond.Width) / 2)
                     rect.Y = CInt((sy - ImageDeFond.Height) / 2)
@@ -530,7 +530,7 @@ Partial Public Class MainForm
                     rect.Height = ImageDeFond.Height
                     DrawingArea.DrawImage(ImageDeFond, rect)
 
-                Case 2
+                Case imagelayouts.topleft
                     DrawingArea.Clear(Color.White)
                     rect.X = 0
                     rect.Y = 0
@@ -539,14 +539,14 @@ Partial Public Class MainForm
                     DrawingArea.DrawImage(ImageDeFond, rect)
 
                 ' Stretch and tile cover the whole page, so no Clear is needed first.
-                Case 3
+                Case imagelayouts.stretch
                     rect.X = 0
                     rect.Y = 0
                     rect.Width = sx
                     rect.Height = sy
                     DrawingArea.DrawImage(ImageDeFond, rect)
 
-                Case 4
+                Case imagelayouts.tile
                     rect.Width = ImageDeFond.Width
                     rect.Height = ImageDeFond.Height
                     ' Tiles start at 0 and step by the image size until they pass the page edge.
@@ -558,7 +558,7 @@ Partial Public Class MainForm
                         Next
                     Next
 
-                Case 5 ' Zoom
+                Case imagelayouts.zoom ' Zoom
                     DrawingArea.Clear(Color.White)
                     ' Guards the ratio against a zero image dimension.
                     If ImageDeFond.Width <> 0 And ImageDeFond.Height <> 0 Then
@@ -638,7 +638,7 @@ Partial Public Class MainForm
     Private Sub TabGraphe_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim i, j As Integer
-            If Mode = 2 Then
+            If Mode = Modes.LiaisonSolide1 Then
                 i = QuelSolideSurXY(e.Location.X, e.Location.Y)
                 If i >= 0 Then
                     ChoixSolide = i
@@ -647,7 +647,7 @@ Partial Public Class MainForm
                     Exit Sub
                 End If
 
-            ElseIf Mode = 3 Then
+            ElseIf Mode = Modes.LiaisonSolide2 Then
                 j = QuelSolideSurXY(e.Location.X, e.Location.Y)
                 ' Clicking empty space or the first solid again is ignored. The two solids of a
                 ' joint must differ.
@@ -669,7 +669,7 @@ Partial Public Class MainForm
                     Exit Sub
                 End If
 
-            ElseIf Mode = 5 Then
+            ElseIf Mode = Modes.SupprimeLiaison Then
                 i = QuelleLiaisonSurXY(e.Location.X, e.Location.Y)
                 If i >= 0 Then
                     SupprimeLiaison(i)
@@ -677,7 +677,7 @@ Partial Public Class MainForm
                     RenduGraphe()
                 End If
 
-            ElseIf Mode = 4 Then
+            ElseIf Mode = Modes.SupprimeSolide Then
                 i = QuelSolideSurXY(e.Location.X, e.Location.Y)
                 If i >= 0 Then
                     SupprimeSolide(i)
@@ -695,7 +695,7 @@ Partial Public Class MainForm
         Dim i As Integer
         ' Dragging can start only from the idle mode. The first solid hit in index order is the
         ' one moved.
-        If Mode = 0 Then 'mode inactif
+        If Mode = Modes.Inactif Then 'mode inactif
             If nbsolides > 0 Then
                 For i = 0 To nbsolides - 1
                     If Solides(i).SurPoint(e.X, e.Y) Then
@@ -709,18 +709,18 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub TabGraphe_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseUp
-        If Mode = 1 Then
+        If Mode = Modes.DeplaceSolide Then
             ModeInactif()
         End If
     End Sub
 
     Private Sub TabGraphe_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabGraphe.MouseMove
         Dim i As Integer
-        If Mode = 1 Then
+        If Mode = Modes.DeplaceSolide Then
             Solides(Solide_MouseDown).NewRenderPosition(e.X, e.Y)
             RenduGraphe()
 
-        ElseIf (Mode = 2) Or (Mode = 3) Then
+        ElseIf (Mode = Modes.LiaisonSolide1) Or (Mode = Modes.LiaisonSolide2) Then
             i = QuelSolideSurXY(e.X, e.Y)
             If i >= 0 Then
                 Solides(i).RenderBold(Viewable)

@@ -94,7 +94,7 @@ Partial Public Class MainForm
         For Indexliaisons = 0 To nbliaisons - 1
             liaisoncourante = Liaisons(Indexliaisons)
             ' Links of type 99 are left out of the bounds.
-            If Not liaisoncourante.type = 99 Then
+            If Not liaisoncourante.type = TypesLiaisons.Inconnue Then
                 Symbole2D = liaisoncourante.Symbole2D(liaisoncourante.IndexSymboleAffiche)
                 ' The symbol's bounds are around its centre: the joint's position in the plane is added.
                 cx = If(PlanSchema = Plans.PlanZY, liaisoncourante.o.z, liaisoncourante.o.x)
@@ -208,13 +208,13 @@ Partial Public Class MainForm
         ' Only the two axes of the displayed plane are written. The third coordinate of xyz keeps
         ' its incoming value, and any other PlanSchema leaves xyz unchanged.
         Select Case PlanSchema
-            Case 0
+            Case Plans.PlanXY
                 xyz.x = xe
                 xyz.y = ye
-            Case 1
+            Case Plans.PlanZY
                 xyz.y = ye
                 xyz.z = xe
-            Case 2
+            Case Plans.PlanXZ
                 xyz.x = xe
                 xyz.z = ye
         End Select
@@ -224,13 +224,13 @@ Partial Public Class MainForm
     Friend Sub ConvertXYZ_XY(ByVal xyz As coord, ByRef xe As Integer, ByRef ye As Integer)
         ' Same plane-to-axis mapping as ConvertXY_XYZ. In plane 1 the screen x is z.
         Select Case PlanSchema
-            Case 0
+            Case Plans.PlanXY
                 xe = xyz.x
                 ye = xyz.y
-            Case 1
+            Case Plans.PlanZY
                 xe = xyz.z
                 ye = xyz.y
-            Case 2
+            Case Plans.PlanXZ
                 xe = xyz.x
                 ye = xyz.z
 
@@ -357,7 +357,7 @@ Partial Public Class MainForm
     Private Function QuelleLiaisonSurSchema(ByVal x As Integer, ByVal y As Integer) As Integer
         Dim i As Integer
         For i = 0 To nbliaisons - 1
-            If Liaisons(i).type <> 99 Then
+            If Liaisons(i).type <> TypesLiaisons.Inconnue Then
                 With Liaisons(i).Symbole2D(Liaisons(i).IndexSymboleAffiche)
                     If x >= .xmin_clic And x <= .xmax_clic And y >= .ymin_clic And y <= .ymax_clic Then Return i
                 End With
@@ -508,7 +508,7 @@ Partial Public Class MainForm
         Dim i, j, x1, y1, x2, y2 As Integer
         g.Clear(TabPageSchema2D.BackColor)
         For i = 0 To nbliaisons - 1
-            If Liaisons(i).type <> 99 Then Liaisons(i).TraceSymbole2D(g, PlanSchema, EchSchema2D, OxSchema, OySchema)
+            If Liaisons(i).type <> TypesLiaisons.Inconnue Then Liaisons(i).TraceSymbole2D(g, PlanSchema, EchSchema2D, OxSchema, OySchema)
         Next
         For i = 0 To nbsolides - 1
             If Not Solides(i).PointsSolide Is Nothing Then

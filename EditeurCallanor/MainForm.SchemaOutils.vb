@@ -79,17 +79,17 @@ Partial Public Class MainForm
         ' Screen x maps to X in planes 0 and 2 and to Z in plane 1. Screen y maps to Y in planes 0
         ' and 1 and to Z in plane 2. Example: x_coord 50, EchSchema2D 2, OxSchema 10 gives 30.
         Select Case PlanSchema
-            Case 0
+            Case Plans.PlanXY
                 'plan XY
                 convert_info_psol.point.x = (info_reti.x_coord + OxSchema) / EchSchema2D
                 convert_info_psol.point.y = (info_reti.y_coord + OySchema) / EchSchema2D
                 convert_info_psol.point.z = p1_main.z
-            Case 1
+            Case Plans.PlanZY
                 'plan YZ
                 convert_info_psol.point.x = p1_main.x
                 convert_info_psol.point.y = (info_reti.y_coord + OySchema) / EchSchema2D
                 convert_info_psol.point.z = (info_reti.x_coord + OxSchema) / EchSchema2D
-            Case 2
+            Case Plans.PlanXZ
                 'plan XZ
                 convert_info_psol.point.x = (info_reti.x_coord + OxSchema) / EchSchema2D
                 convert_info_psol.point.y = p1_main.y
@@ -114,21 +114,21 @@ Partial Public Class MainForm
         Me.TextBoxX.Text = mapos.x.ToString
         Me.TextBoxY.Text = mapos.y.ToString
         Me.TextBoxZ.Text = mapos.z.ToString
-        If Me.SchemaMode = 2 Then
+        If Me.SchemaMode = SchemaModes.DéplacerLiaison Then
             ' on est en mode deplacement d'une liaison
             p1main_ = Liaisons(Me.surliaison).o
             'On modifie maintenant la position de la liaison dans le schema
-            If PlanSchema = 0 Then
+            If PlanSchema = Plans.PlanXY Then
                 ' Only the two in-plane coordinates change, and the depth coordinate is kept.
                 ' Example: e.X 200, EchSchema2D 2, OxSchema 10 gives 105.
                 Liaisons(Me.surliaison).o.x = (e.X + OxSchema) / EchSchema2D
                 Liaisons(Me.surliaison).o.y = (e.Y + OySchema) / EchSchema2D
             End If
-            If PlanSchema = 1 Then
+            If PlanSchema = Plans.PlanZY Then
                 Liaisons(Me.surliaison).o.z = (e.X + OxSchema) / EchSchema2D
                 Liaisons(Me.surliaison).o.y = (e.Y + OySchema) / EchSchema2D
             End If
-            If PlanSchema = 2 Then
+            If PlanSchema = Plans.PlanXZ Then
                 Liaisons(Me.surliaison).o.x = (e.X + OxSchema) / EchSchema2D
                 Liaisons(Me.surliaison).o.z = (e.Y + OySchema) / EchSchema2D
             End If
@@ -162,13 +162,13 @@ Partial Public Class MainForm
             End If
             ' The schema page is redrawn whole: the symbols and the solids' lines.
             Me.rafraichissement()
-        ElseIf Me.SchemaMode >= 100 And Me.SchemaMode <= 113 Then
+        ElseIf Me.SchemaMode >= SchemaModes.PlaceLiaisonDébut And Me.SchemaMode <= SchemaModes.PlaceLiaisonFin Then
             ' on est en mode dessin d'une liaison
             'on crée le premier point de la liaison
             Me.ConvertXY_XYZ(e.X, e.Y, Me.nouvelleliaison.o)
             Me.rafraichissement()
             Me.nouvelleliaison.TraceSymbole2D(mongraph, PlanSchema, EchSchema2D, OxSchema, OySchema, True)
-        ElseIf Me.SchemaMode = 4 Then
+        ElseIf Me.SchemaMode = SchemaModes.TracerSolide Then
             'on est en mode reticule
             Me.xreticule = e.X
             Me.yreticule = e.Y
@@ -185,7 +185,7 @@ Partial Public Class MainForm
                 'on trace le nouvel axe
                 mongraph.DrawLine(Pens.Black, Me.x1trace, Me.y1trace, Me.x2trace, Me.y2trace)
             End If
-        ElseIf Me.SchemaMode = 5 Then
+        ElseIf Me.SchemaMode = SchemaModes.Pan Then
             'deplace le schema
             If Me.isDrag Then
                 ' The origin moves against the mouse, so dragging 15 px right lowers OxSchema by
@@ -270,13 +270,13 @@ Partial Public Class MainForm
             End If
         Next
         Me.rota = False
-        Me.change_schema2D_Mode(0, "Inactif.")
+        Me.change_schema2D_Mode(SchemaModes.Inactif, "Inactif.")
     End Sub
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
-        If Me.SchemaMode = 3 Then
-            change_schema2D_Mode(0, "Inactif.")
+        If Me.SchemaMode = SchemaModes.SupprimeLiaison Then
+            change_schema2D_Mode(SchemaModes.Inactif, "Inactif.")
         Else
-            change_schema2D_Mode(3, "Cliquer sur la liaison à supprimer.")
+            change_schema2D_Mode(SchemaModes.SupprimeLiaison, "Cliquer sur la liaison à supprimer.")
         End If
 
     End Sub
@@ -284,22 +284,22 @@ Partial Public Class MainForm
     ''' A second click while in mode 1 returns to the inactive mode.
     ''' </summary>
     Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
-        If Me.SchemaMode = 1 Then
-            change_schema2D_Mode(0, "Inactif")
+        If Me.SchemaMode = SchemaModes.RotationLiaison Then
+            change_schema2D_Mode(SchemaModes.Inactif, "Inactif")
         Else
-            change_schema2D_Mode(1, "Cliquer sur la liaison à tourner")
+            change_schema2D_Mode(SchemaModes.RotationLiaison, "Cliquer sur la liaison à tourner")
         End If
     End Sub
     Private Sub PlanXYToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlanXYToolStripMenuItem.Click
-        Me.ChangePlan2D(0)
+        Me.ChangePlan2D(Plans.PlanXY)
         rafraichissement()
     End Sub
     Private Sub PlanYZToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlanYZToolStripMenuItem.Click
-        Me.ChangePlan2D(1)
+        Me.ChangePlan2D(Plans.PlanZY)
         rafraichissement()
     End Sub
     Private Sub PlanXZToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PlanXZToolStripMenuItem.Click
-        Me.ChangePlan2D(2)
+        Me.ChangePlan2D(Plans.PlanXZ)
         rafraichissement()
     End Sub
     ''' <summary>
@@ -310,23 +310,23 @@ Partial Public Class MainForm
     Private Sub change_schema2D_Mode(ByVal s2dmode As Integer, ByVal texte As String)
         Me.SchemaMode = s2dmode
         Me.ToolStripStatusLabel1.Text = texte
-        If s2dmode <> 4 Then
+        If s2dmode <> SchemaModes.TracerSolide Then
             Me.Button2.Text = "Tracer"
         End If
         Select Case Me.SchemaMode
-            Case 0
+            Case SchemaModes.Inactif
                 Me.Cursor = Cursors.Default
-            Case 100 To 113
+            Case SchemaModes.PlaceLiaisonDébut To SchemaModes.PlaceLiaisonFin
                 Me.Cursor = Cursors.Hand
-            Case 2
+            Case SchemaModes.DéplacerLiaison
                 Me.Cursor = Cursors.NoMove2D
-            Case 1
+            Case SchemaModes.RotationLiaison
                 Me.Cursor = Cursors.PanNorth
-            Case 3
+            Case SchemaModes.SupprimeLiaison
                 Me.Cursor = Cursors.No
-            Case 4
+            Case SchemaModes.TracerSolide
                 Me.Cursor = Cursors.Cross
-            Case 5
+            Case SchemaModes.Pan
                 Me.Cursor = Cursors.SizeAll
         End Select
 
@@ -396,7 +396,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
         sender.BorderStyle = BorderStyle.FixedSingle
-        change_schema2D_Mode(103, "Cliquer pour poser une glissière")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonGlissière, "Cliquer pour poser une glissière")
         CreeLiaison(TypesLiaisons.Glissière)
     End Sub
     ''' <summary>
@@ -404,7 +404,7 @@ Partial Public Class MainForm
     ''' the pointer leaves it.
     ''' </summary>
     Private Sub PictureBox1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
-        If Me.SchemaMode <> 103 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonGlissière Then
             Me.PictureBox1.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox1.BorderStyle = BorderStyle.FixedSingle
@@ -415,107 +415,107 @@ Partial Public Class MainForm
     End Sub
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         sender.BorderStyle = BorderStyle.FixedSingle
-        change_schema2D_Mode(102, "Cliquer pour poser un pivot")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonPivot, "Cliquer pour poser un pivot")
         CreeLiaison(TypesLiaisons.Pivot)
     End Sub
     Private Sub PictureBox2_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseLeave
-        If Me.SchemaMode <> 102 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonPivot Then
             Me.PictureBox2.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox2.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
-        change_schema2D_Mode(104, "Cliquer pour poser une hélicoïdale")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonHélicoïdale, "Cliquer pour poser une hélicoïdale")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Hélicoïdale)
     End Sub
     Private Sub PictureBox3_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.MouseLeave
-        If Me.SchemaMode <> 104 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonHélicoïdale Then
             Me.PictureBox3.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox3.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.Click
-        change_schema2D_Mode(105, "Cliquer pour poser une pivot glissant")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonPivotGlissant, "Cliquer pour poser une pivot glissant")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.PivotGlissant)
     End Sub
     Private Sub PictureBox4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.MouseLeave
-        If Me.SchemaMode <> 105 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonPivotGlissant Then
             Me.PictureBox4.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox4.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
-        change_schema2D_Mode(106, "Cliquer pour poser une rotule à doigt")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonRotuleADoigt, "Cliquer pour poser une rotule à doigt")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.RotuleADoigt)
     End Sub
     Private Sub PictureBox5_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.MouseLeave
-        If Me.SchemaMode <> 106 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonRotuleADoigt Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox7.Click
-        change_schema2D_Mode(101, "Cliquer pour poser un encastrement")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonEncastrement, "Cliquer pour poser un encastrement")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Encastrement)
     End Sub
     Private Sub PictureBox7_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox7.MouseLeave
-        If Me.SchemaMode <> 101 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonEncastrement Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox8.Click
-        change_schema2D_Mode(108, "Cliquer pour poser un appui plan")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonAppuiPlan, "Cliquer pour poser un appui plan")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.AppuiPlan)
     End Sub
     Private Sub PictureBox8_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox8.MouseLeave
-        If Me.SchemaMode <> 108 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonAppuiPlan Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox9.Click
-        change_schema2D_Mode(111, "Cliquer pour poser un contact ponctuel")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonPonctuelle, "Cliquer pour poser un contact ponctuel")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Ponctuelle)
     End Sub
     Private Sub PictureBox9_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox9.MouseLeave
-        If Me.SchemaMode <> 111 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonPonctuelle Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox10.Click
-        change_schema2D_Mode(110, "Cliquer pour poser un contact linéaire annulaire")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonLinéaireAnnulaire, "Cliquer pour poser un contact linéaire annulaire")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.LinéaireAnnulaire)
     End Sub
     Private Sub PictureBox10_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox10.MouseLeave
-        If Me.SchemaMode <> 110 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonLinéaireAnnulaire Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
         End If
     End Sub
     Private Sub PictureBox11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox11.Click
-        change_schema2D_Mode(109, "Cliquer pour poser un contact linéaire rectiligne")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonLinéaireRectiligne, "Cliquer pour poser un contact linéaire rectiligne")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.LinéaireRectiligne)
     End Sub
     Private Sub PictureBox11_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox11.MouseLeave
-        If Me.SchemaMode <> 109 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonLinéaireRectiligne Then
             sender.BorderStyle = BorderStyle.None
         Else
             sender.BorderStyle = BorderStyle.FixedSingle
@@ -528,20 +528,20 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub TabPageSchema2D_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, TabPageSchema2D.MouseUp
         Me.isDrag = False
-        If Me.SchemaMode = 2 Then
-            Me.change_schema2D_Mode(0, "Inactif")
+        If Me.SchemaMode = SchemaModes.DéplacerLiaison Then
+            Me.change_schema2D_Mode(SchemaModes.Inactif, "Inactif")
             Me.surliaison = -1
         End If
     End Sub
 
     Private Sub PictureBox6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.Click
-        change_schema2D_Mode(107, "Cliquer pour poser une rotule")
+        change_schema2D_Mode(SchemaModes.PlaceLiaisonRotule, "Cliquer pour poser une rotule")
         sender.BorderStyle = BorderStyle.FixedSingle
         CreeLiaison(TypesLiaisons.Rotule)
     End Sub
 
     Private Sub PictureBox6_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.MouseLeave
-        If Me.SchemaMode <> 107 Then
+        If Me.SchemaMode <> SchemaModes.PlaceLiaisonRotule Then
             Me.PictureBox6.BorderStyle = BorderStyle.None
         Else
             Me.PictureBox6.BorderStyle = BorderStyle.FixedSingle

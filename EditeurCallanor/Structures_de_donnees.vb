@@ -226,7 +226,7 @@ Public Structure doc_prop_structure
         commentaire = ""
         auteur = ""
         Decade_Datas.Reset()
-        image_layout = 0
+        image_layout = imagelayouts.none
         image_filename = ""
         filename = ""
     End Sub

@@ -239,29 +239,28 @@ ByVal swMateEnt As SldWorks.MateEntity2)
 
         If numentitectrte = 2 Then
             If typectrte = "Sur place" Then
-                listeddl(indexctrte).type = "0"
+                listeddl(indexctrte).type = TypesLiaisons.Encastrement
             End If
             ' Codes follow swMateEntity2ReferenceType_e: 0 point, 1 line, 2 circle, 3 plane, 4
-            ' cylinder, 5 sphere, 7 cone. Each code is a String that is converted into the Long
-            ' field, so MainForm receives the number.
+            ' cylinder, 5 sphere, 7 cone.
             If typectrte = "Distance" Or typectrte = "Coaxiale" Or typectrte = "Coaxial" Or typectrte = "Coïncidente" Or typectrte = "Concentrique" Then
                 Select Case typeentite(2)
                     Case 0, 2, 5
                         Select Case typeentite(1)
                             Case 0, 2, 5
-                                listeddl(indexctrte).type = "6"
+                                listeddl(indexctrte).type = TypesLiaisons.Rotule
                                 ' A pair of points has no direction of its own, so a fixed X axis
                                 ' is stored.
                                 listeddl(indexctrte).axe.x = 1
                                 listeddl(indexctrte).axe.y = 0
                                 listeddl(indexctrte).axe.z = 0
                             Case 1, 4
-                                listeddl(indexctrte).type = "9"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireAnnulaire
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
                             Case 3
-                                listeddl(indexctrte).type = "10"
+                                listeddl(indexctrte).type = TypesLiaisons.Ponctuelle
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
@@ -269,18 +268,18 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Case 1
                         Select Case typeentite(1)
                             Case 0, 2, 5
-                                listeddl(indexctrte).type = "9"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireAnnulaire
                                 listeddl(indexctrte).axe.x = swEntityParams(3)
                                 listeddl(indexctrte).axe.y = swEntityParams(4)
                                 listeddl(indexctrte).axe.z = swEntityParams(5)
 
                             Case 1, 4
-                                listeddl(indexctrte).type = "4"
+                                listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
                             Case 3
-                                listeddl(indexctrte).type = "8"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireRectiligne
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
@@ -294,12 +293,12 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Case 3
                         Select Case typeentite(1)
                             Case 0, 2, 5
-                                listeddl(indexctrte).type = "10"
+                                listeddl(indexctrte).type = TypesLiaisons.Ponctuelle
                                 listeddl(indexctrte).axe.x = swEntityParams(3)
                                 listeddl(indexctrte).axe.y = swEntityParams(4)
                                 listeddl(indexctrte).axe.z = swEntityParams(5)
                             Case 1, 4
-                                listeddl(indexctrte).type = "8"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireRectiligne
                                 listeddl(indexctrte).axe2.x = listeaxes(1)
                                 listeddl(indexctrte).axe2.y = listeaxes(2)
                                 listeddl(indexctrte).axe2.z = listeaxes(3)
@@ -307,7 +306,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                                 listeddl(indexctrte).axe.y = swEntityParams(4)
                                 listeddl(indexctrte).axe.z = swEntityParams(5)
                             Case 3
-                                listeddl(indexctrte).type = "7"
+                                listeddl(indexctrte).type = TypesLiaisons.AppuiPlan
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
@@ -315,23 +314,23 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Case 4
                         Select Case typeentite(1)
                             Case 0
-                                listeddl(indexctrte).type = "9"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireAnnulaire
                                 listeddl(indexctrte).axe.x = swEntityParams(3)
                                 listeddl(indexctrte).axe.y = swEntityParams(4)
                                 listeddl(indexctrte).axe.z = swEntityParams(5)
                             Case 1
-                                listeddl(indexctrte).type = "4"
+                                listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
 
                             Case 2
-                                listeddl(indexctrte).type = "9"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireAnnulaire
                                 listeddl(indexctrte).axe.x = swEntityParams(3)
                                 listeddl(indexctrte).axe.y = swEntityParams(4)
                                 listeddl(indexctrte).axe.z = swEntityParams(5)
                             Case 3
-                                listeddl(indexctrte).type = "8"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireRectiligne
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
@@ -339,13 +338,13 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                                 listeddl(indexctrte).axe2.y = swEntityParams(4)
                                 listeddl(indexctrte).axe2.z = swEntityParams(5)
                             Case 4
-                                listeddl(indexctrte).type = "4"
+                                listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
 
                             Case 5
-                                listeddl(indexctrte).type = "9"
+                                listeddl(indexctrte).type = TypesLiaisons.LinéaireAnnulaire
                                 listeddl(indexctrte).axe.x = swEntityParams(3)
                                 listeddl(indexctrte).axe.y = swEntityParams(4)
                                 listeddl(indexctrte).axe.z = swEntityParams(5)
@@ -362,7 +361,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
 
                         If typeentite(1) = 7 Then
 
-                            listeddl(indexctrte).type = "6"
+                            listeddl(indexctrte).type = TypesLiaisons.Rotule
                             listeddl(indexctrte).axe.x = swEntityParams(3)
                             listeddl(indexctrte).axe.y = swEntityParams(4)
                             listeddl(indexctrte).axe.z = swEntityParams(5)
@@ -370,7 +369,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Case 1, 4
                         If typeentite(1) = 7 Then
 
-                            listeddl(indexctrte).type = "4"
+                            listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                             listeddl(indexctrte).axe.x = listeaxes(1)
                             listeddl(indexctrte).axe.y = listeaxes(2)
                             listeddl(indexctrte).axe.z = listeaxes(3)
@@ -378,17 +377,17 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Case 7 'Cone
                         Select Case typeentite(1)
                             Case 0, 2, 5
-                                listeddl(indexctrte).type = "6"
+                                listeddl(indexctrte).type = TypesLiaisons.Rotule
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
                             Case 1, 4
-                                listeddl(indexctrte).type = "4"
+                                listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                                 listeddl(indexctrte).axe.x = swEntityParams(3)
                                 listeddl(indexctrte).axe.y = swEntityParams(4)
                                 listeddl(indexctrte).axe.z = swEntityParams(5)
                             Case 7
-                                listeddl(indexctrte).type = "1"
+                                listeddl(indexctrte).type = TypesLiaisons.Pivot
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
@@ -406,7 +405,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Dim m As Integer
                     m = typeentite(1)
                     If m = 7 Then
-                        listeddl(indexctrte).type = "1"
+                        listeddl(indexctrte).type = TypesLiaisons.Pivot
                         listeddl(indexctrte).axe.x = listeaxes(1)
                         listeddl(indexctrte).axe.y = listeaxes(2)
                         listeddl(indexctrte).axe.z = listeaxes(3)
@@ -422,7 +421,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Case 1, 4
                         If typeentite(1) = 7 Then
 
-                            listeddl(indexctrte).type = "4"
+                            listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                             listeddl(indexctrte).axe.x = listeaxes(1)
                             listeddl(indexctrte).axe.y = listeaxes(2)
                             listeddl(indexctrte).axe.z = listeaxes(3)
@@ -431,7 +430,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                         Select Case typeentite(1)
                             Case 1, 4, 7
 
-                                listeddl(indexctrte).type = "4"
+                                listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
@@ -448,7 +447,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                     Case 1, 4, 7
                         If typeentite(1) = 3 Then
 
-                            listeddl(indexctrte).type = "4"
+                            listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                             listeddl(indexctrte).axe.x = swEntityParams(3)
                             listeddl(indexctrte).axe.y = swEntityParams(4)
                             listeddl(indexctrte).axe.z = swEntityParams(5)
@@ -457,7 +456,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                         Select Case typeentite(1)
                             Case 1, 4, 7
 
-                                listeddl(indexctrte).type = "4"
+                                listeddl(indexctrte).type = TypesLiaisons.PivotGlissant
                                 listeddl(indexctrte).axe.x = listeaxes(1)
                                 listeddl(indexctrte).axe.y = listeaxes(2)
                                 listeddl(indexctrte).axe.z = listeaxes(3)
@@ -519,7 +518,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                 listeddl(i).axe2.y = 0
                 listeddl(i).axe2.z = 0
                 ' 99 is the type left on any entry that no rule classifies.
-                listeddl(i).type = 99
+                listeddl(i).type = TypesLiaisons.Inconnue
                 listeddl(i).s1 = ""
                 listeddl(i).s2 = ""
                 listeddl(i).x = 0
@@ -886,7 +885,7 @@ ByVal swMateEnt As SldWorks.MateEntity2)
             If k = 1 Then
                 indexctrte = indexctrte + 1
                 listeddl(indexctrte).s1 = nompiece
-                listeddl(indexctrte).type = 0
+                listeddl(indexctrte).type = TypesLiaisons.Encastrement
                 listeddl(indexctrte).axe.x = listeaxes(1)
                 listeddl(indexctrte).axe.y = listeaxes(2)
                 listeddl(indexctrte).axe.z = listeaxes(3)

@@ -27,7 +27,7 @@ Public Class emf
         ' Les positions à l'écran sont celles du dernier tracé.
         f.rafraichissement()
         For i = 0 To f.nbliaisons - 1
-            If f.Liaisons(i).type = 99 Then Continue For
+            If f.Liaisons(i).type = TypesLiaisons.Inconnue Then Continue For
             Dim s = f.Liaisons(i).Symbole2D(f.Liaisons(i).IndexSymboleAffiche)
             For c = 0 To s.NbLayers - 1
                 For k = 0 To s.NbShapes(c) - 1

@@ -154,7 +154,7 @@ Public Structure liaison
 
         DialogLiaison.TextBox1.Text = nom
 
-        If type = 99 Then
+        If type = TypesLiaisons.Inconnue Then
             DialogLiaison.ComboType.SelectedIndex = DialogLiaison.ComboType.Items.Count - 1
         Else
             DialogLiaison.ComboType.SelectedIndex = type
@@ -216,7 +216,7 @@ Public Structure liaison
             res = True
             nom = DialogLiaison.TextBox1.Text
             If DialogLiaison.ComboType.SelectedIndex = DialogLiaison.ComboType.Items.Count - 1 Then
-                type = 99
+                type = TypesLiaisons.Inconnue
             Else
                 type = DialogLiaison.ComboType.SelectedIndex
             End If
@@ -288,7 +288,7 @@ Public Structure liaison
 
         ' Récupère le symbole approprié
         Select Case planvisu
-            Case 0
+            Case MainForm.Plans.PlanXY
                 ' Assigning to Integer rounds half to even: 2.5 becomes 2, 3.5 becomes 4.
                 xsymb = o.x * echellevisu
                 ysymb = o.y * echellevisu
@@ -298,7 +298,7 @@ Public Structure liaison
                 Else
                     Symbole2D(idsymb).angle = Trigo.Angle(0, 0, v1.x, v1.y) * 180.0# / Math.PI
                 End If
-            Case 1
+            Case MainForm.Plans.PlanZY
                 xsymb = o.z * echellevisu
                 ysymb = o.y * echellevisu
                 If v1.x <> 0 And v1.y = 0 And v1.z = 0 Then
@@ -307,7 +307,7 @@ Public Structure liaison
                 Else
                     Symbole2D(idsymb).angle = Trigo.Angle(0, 0, v1.z, v1.y) * 180.0# / Math.PI
                 End If
-            Case 2
+            Case MainForm.Plans.PlanXZ
                 xsymb = o.x * echellevisu
                 ysymb = o.z * echellevisu
                 If v1.x = 0 And v1.y <> 0 And v1.z = 0 Then
@@ -357,47 +357,47 @@ Public Structure liaison
         Next i
 
         Select Case type
-            Case 0      ' Encastrement
+            Case TypesLiaisons.Encastrement
                 Symbole2D(0).LireFichier("images/encastrement_0.xml")
                 Symbole2D(1).LireFichier("images/encastrement_0.xml")
                 Symbole2D(2).LireFichier("images/encastrement_0.xml")
-            Case 9      ' Linéaire annulaire
+            Case TypesLiaisons.LinéaireAnnulaire
                 Symbole2D(0).LireFichier("images/lineaireannu_0.xml")
                 Symbole2D(1).LireFichier("images/lineaireannu_1.xml")
                 Symbole2D(2).LireFichier("images/lineaireannu_0.xml")
-            Case 8      ' Linéaire rectiligne
+            Case TypesLiaisons.LinéaireRectiligne
                 Symbole2D(0).LireFichier("images/lineairerect_0.xml")
                 Symbole2D(1).LireFichier("images/lineairerect_1.xml")
                 Symbole2D(2).LireFichier("images/lineairerect_2.xml")
-            Case 4      ' Pivot glissant
+            Case TypesLiaisons.PivotGlissant
                 Symbole2D(0).LireFichier("images/pivotgliss_0.xml")
                 Symbole2D(1).LireFichier("images/pivotgliss_1.xml")
                 Symbole2D(2).LireFichier("images/pivotgliss_0.xml")
-            Case 10      ' Ponctuelle
+            Case TypesLiaisons.Ponctuelle
                 Symbole2D(0).LireFichier("images/ponctuelle_0.xml")
                 Symbole2D(1).LireFichier("images/ponctuelle_1.xml")
                 Symbole2D(2).LireFichier("images/ponctuelle_0.xml")
-            Case 5      ' Rotule à doigt
+            Case TypesLiaisons.RotuleADoigt
                 Symbole2D(0).LireFichier("images/rotuledoigt_0.xml")
                 Symbole2D(1).LireFichier("images/rotuledoigt_1.xml")
                 Symbole2D(2).LireFichier("images/rotuledoigt_0.xml")
-            Case 2      ' Glissière
+            Case TypesLiaisons.Glissière
                 Symbole2D(0).LireFichier("images/glissiere_0.xml")
                 Symbole2D(1).LireFichier("images/glissiere_1.xml")
                 Symbole2D(2).LireFichier("images/glissiere_0.xml")
-            Case 1      ' Pivot
+            Case TypesLiaisons.Pivot
                 Symbole2D(0).LireFichier("images/pivot_0.xml")
                 Symbole2D(1).LireFichier("images/pivot_1.xml")
                 Symbole2D(2).LireFichier("images/pivot_0.xml")
-            Case 6      ' Rotule
+            Case TypesLiaisons.Rotule
                 Symbole2D(0).LireFichier("images/rotule_0.xml")
                 Symbole2D(1).LireFichier("images/rotule_0.xml")
                 Symbole2D(2).LireFichier("images/rotule_0.xml")
-            Case 3      ' Hélicoïdale
+            Case TypesLiaisons.Hélicoïdale
                 Symbole2D(0).LireFichier("images/helicoidale_0.xml")
                 Symbole2D(1).LireFichier("images/helicoidale_1.xml")
                 Symbole2D(2).LireFichier("images/helicoidale_0.xml")
-            Case 7      ' Appui plan
+            Case TypesLiaisons.AppuiPlan
                 Symbole2D(0).LireFichier("images/appuiplan_0.xml")
                 Symbole2D(1).LireFichier("images/appuiplan_1.xml")
                 Symbole2D(2).LireFichier("images/appuiplan_0.xml")

@@ -213,7 +213,7 @@ Namespace viewerdirect3d
             ' from the clearing above.
             For i = 0 To MainForm.nbliaisons - 1
                 ' A type 99 joint gets no slot, no anchor and no triangles.
-                If MainForm.Liaisons(i).type = 99 Then GoTo suivant
+                If MainForm.Liaisons(i).type = TypesLiaisons.Inconnue Then GoTo suivant
 
                 Dim numsolide1, numsolide2, indsolide As Integer
                 indsolide = 0
@@ -291,7 +291,7 @@ Namespace viewerdirect3d
                 couleurs1 = RGB(MainForm.Solides(MainForm.Liaisons(i).s1).b, MainForm.Solides(MainForm.Liaisons(i).s1).g, MainForm.Solides(MainForm.Liaisons(i).s1).r)
                 couleurs2 = RGB(MainForm.Solides(MainForm.Liaisons(i).s2).b, MainForm.Solides(MainForm.Liaisons(i).s2).g, MainForm.Solides(MainForm.Liaisons(i).s2).r)
 
-                If MainForm.Liaisons(i).type = 3 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.Hélicoïdale Then
 
                     Dim angle0, rayon, largeur As Single
 
@@ -380,7 +380,7 @@ Namespace viewerdirect3d
 
                 End If
 
-                If MainForm.Liaisons(i).type = 5 Or MainForm.Liaisons(i).type = 6 Or MainForm.Liaisons(i).type = 9 Or MainForm.Liaisons(i).type = 10 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.RotuleADoigt Or MainForm.Liaisons(i).type = TypesLiaisons.Rotule Or MainForm.Liaisons(i).type = TypesLiaisons.LinéaireAnnulaire Or MainForm.Liaisons(i).type = TypesLiaisons.Ponctuelle Then
 
                     Dim a0, rayon, pasangle, angle, largeur As Single
 
@@ -394,7 +394,7 @@ Namespace viewerdirect3d
                             pasangle = Math.PI / 12
                             angle = Math.PI * m / 12
                             ' Type 10 moves the ball 0.05 along local x.
-                            If MainForm.Liaisons(i).type = 10 Then
+                            If MainForm.Liaisons(i).type = TypesLiaisons.Ponctuelle Then
                                 largeur = 0.05
                             Else
                                 largeur = 0
@@ -481,7 +481,7 @@ Namespace viewerdirect3d
 
                 End If
 
-                If MainForm.Liaisons(i).type = 5 Or MainForm.Liaisons(i).type = 6 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.RotuleADoigt Or MainForm.Liaisons(i).type = TypesLiaisons.Rotule Then
 
                     Dim angle, rayon, largeur, hauteur As Single
 
@@ -575,7 +575,7 @@ Namespace viewerdirect3d
 
                 ' Types 7, 8 and 10 get a 0.2 by 0.2 square plate in the local y-z plane at x = 0:
                 ' two triangles in solid 1's colour, with the joint origin as solid 1's anchor.
-                If MainForm.Liaisons(i).type = 7 Or MainForm.Liaisons(i).type = 8 Or MainForm.Liaisons(i).type = 10 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.AppuiPlan Or MainForm.Liaisons(i).type = TypesLiaisons.LinéaireRectiligne Or MainForm.Liaisons(i).type = TypesLiaisons.Ponctuelle Then
 
                     For k = 1 To 2
                         listecoordsolide(numsolide1, listenbliaisonsolide(numsolide1), k, 1) = MainForm.Liaisons(i).o.x * facteurechelle
@@ -655,7 +655,7 @@ Namespace viewerdirect3d
 
                 ' Type 7 adds a second plate 0.02 further along local x, in solid 2's colour, and
                 ' anchors solid 2 at the origin.
-                If MainForm.Liaisons(i).type = 7 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.AppuiPlan Then
 
                     For k = 1 To 2
                         listecoordsolide(numsolide2, listenbliaisonsolide(numsolide2), k, 1) = MainForm.Liaisons(i).o.x * facteurechelle
@@ -735,7 +735,7 @@ Namespace viewerdirect3d
 
                 ' Type 1 gets two pins of radius 0.01 along local y, from -0.05 to 0.05, at local
                 ' x +0.13 for k = 1 and -0.13 for k = 2: 48 triangles.
-                If MainForm.Liaisons(i).type = 1 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.Pivot Then
 
                     Dim angle, rayon, decalage As Single
 
@@ -820,7 +820,7 @@ Namespace viewerdirect3d
                     Next
                 End If
 
-                If MainForm.Liaisons(i).type = 0 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.Encastrement Then
 
                     Dim solidecourant As Integer
                     Dim largeur, rayon, decalage As Single
@@ -951,9 +951,9 @@ Namespace viewerdirect3d
                 ' A rod of radius 0.01 along local x, for types 1, 2, 3, 4 and 5, in solid 2's
                 ' colour. It runs from 0 to 0.1 for type 5 and from -0.18 to 0.18 for the others.
                 ' Here decalage and largeur hold the two x ends.
-                If MainForm.Liaisons(i).type = 1 Or MainForm.Liaisons(i).type = 4 Or MainForm.Liaisons(i).type = 3 Or MainForm.Liaisons(i).type = 5 Or MainForm.Liaisons(i).type = 2 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.Pivot Or MainForm.Liaisons(i).type = TypesLiaisons.PivotGlissant Or MainForm.Liaisons(i).type = TypesLiaisons.Hélicoïdale Or MainForm.Liaisons(i).type = TypesLiaisons.RotuleADoigt Or MainForm.Liaisons(i).type = TypesLiaisons.Glissière Then
                     Dim largeur, rayon, angle, decalage As Single
-                    If MainForm.Liaisons(i).type = 5 Then
+                    If MainForm.Liaisons(i).type = TypesLiaisons.RotuleADoigt Then
                         decalage = 0
                         largeur = 0.1
                     Else
@@ -1058,14 +1058,14 @@ Namespace viewerdirect3d
 
                 ' A cylinder of radius 0.05 from local x -0.1 to 0.1, for types 1, 3, 4 and 8, in
                 ' solid 1's colour: 24 triangles.
-                If MainForm.Liaisons(i).type = 1 Or MainForm.Liaisons(i).type = 4 Or MainForm.Liaisons(i).type = 8 Or MainForm.Liaisons(i).type = 3 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.Pivot Or MainForm.Liaisons(i).type = TypesLiaisons.PivotGlissant Or MainForm.Liaisons(i).type = TypesLiaisons.LinéaireRectiligne Or MainForm.Liaisons(i).type = TypesLiaisons.Hélicoïdale Then
 
                     Dim longueur, largeur, profondeur, angle, rayon As Single
 
                     ' Type 8 aims this cylinder along v2 instead of v1 and shifts it, after the
                     ' turn, by 0.05 along v1's unit direction. Example: v1 (0,0,2) gives longueur
                     ' 0, largeur 0 and profondeur 0.05.
-                    If MainForm.Liaisons(i).type = 8 Then
+                    If MainForm.Liaisons(i).type = TypesLiaisons.LinéaireRectiligne Then
                         longueur = 0.05 * MainForm.Liaisons(i).v1.x / Math.Sqrt(Math.Pow(MainForm.Liaisons(i).v1.x, 2) + Math.Pow(MainForm.Liaisons(i).v1.y, 2) + Math.Pow(MainForm.Liaisons(i).v1.z, 2))
                         largeur = 0.05 * MainForm.Liaisons(i).v1.y / Math.Sqrt(Math.Pow(MainForm.Liaisons(i).v1.x, 2) + Math.Pow(MainForm.Liaisons(i).v1.y, 2) + Math.Pow(MainForm.Liaisons(i).v1.z, 2))
                         profondeur = 0.05 * MainForm.Liaisons(i).v1.z / Math.Sqrt(Math.Pow(MainForm.Liaisons(i).v1.x, 2) + Math.Pow(MainForm.Liaisons(i).v1.y, 2) + Math.Pow(MainForm.Liaisons(i).v1.z, 2))
@@ -1204,7 +1204,7 @@ Namespace viewerdirect3d
 
                         ' Type 8 also closes both ends with discs fanned to the axis, adding
                         ' another 24 triangles.
-                        If MainForm.Liaisons(i).type = 8 Then
+                        If MainForm.Liaisons(i).type = TypesLiaisons.LinéaireRectiligne Then
                             xinit = -0.1
                             yinit = 0.05 * Math.Sin(rayon)
                             zinit = 0.05 * Math.Cos(rayon)
@@ -1281,7 +1281,7 @@ Namespace viewerdirect3d
                 ' Type 9 is a half shell of radius 0.05: six steps of 2π/11 starting at -π,
                 ' spanning 12π/11, a little over half a turn. That makes 12 triangles in solid 1's
                 ' colour.
-                If MainForm.Liaisons(i).type = 9 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.LinéaireAnnulaire Then
 
                     Dim angle, rayon As Single
 
@@ -1377,7 +1377,7 @@ Namespace viewerdirect3d
                 ' Type 2, first loop: four flat strips from the axis out to the corners of a
                 ' square of half-diagonal 0.05, in solid 2's colour. rayon steps by π/2 from π/4,
                 ' and j = 4 repeats j = 0.
-                If MainForm.Liaisons(i).type = 2 Then
+                If MainForm.Liaisons(i).type = TypesLiaisons.Glissière Then
 
                     Dim angle, rayon As Single
 
@@ -1941,15 +1941,15 @@ suivant:
             End If
             fenetre.Icon = My.Forms.visionneuse.Icon
             fenetre.Show()
-            MainForm.State_visio3D = 2
+            MainForm.State_visio3D = MainForm.v3D.active
             'gestion de la sortie de la boucle
             Do While fenetre.Created
                 fenetre.Render()
                 ' DoEvents lets mouse, key and close messages through between frames.
                 Application.DoEvents()
-                If MainForm.State_visio3D = 3 Then
+                If MainForm.State_visio3D = MainForm.v3D.main_request_stop Then
                     ' The state is reset before Close so the request is handled only once.
-                    MainForm.State_visio3D = 0
+                    MainForm.State_visio3D = MainForm.v3D.unloaded
                     fenetre.Close()
                 End If
             Loop
@@ -2022,7 +2022,7 @@ suivant:
         ''' However the window is closed, the main form sees the viewer as closed.
         ''' </summary>
         Private Sub visionneuse_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-            MainForm.State_visio3D = 0
+            MainForm.State_visio3D = MainForm.v3D.unloaded
         End Sub
     End Class
 End Namespace
