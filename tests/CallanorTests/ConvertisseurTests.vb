@@ -49,7 +49,7 @@ Public Class ConvertisseurTests
     End Function
 
     <Fact>
-    Public Sub C1_ConstruitLaMaquette()
+    Public Sub ConstruitLaMaquette()
         Dim sortie = NouveauDossier()
         Convertit(Path.GetFullPath("data/schema.xml"), sortie, 1.0)
         Dim haut = Path.Combine(sortie, "SchemaCinematique.iam")
@@ -75,7 +75,7 @@ Public Class ConvertisseurTests
     End Sub
 
     <Fact>
-    Public Sub C2_EchelleDeuxDonneDesPiecesDerivees()
+    Public Sub EchelleDeuxDonneDesPiecesDerivees()
         Dim sortie = NouveauDossier()
         ' /scale= before /file= and /dir= is kept.
         ConvertitEnLigne("/scale=2", "/file=" & Path.GetFullPath("data/schema.xml"), "/dir=" & sortie)
@@ -88,7 +88,7 @@ Public Class ConvertisseurTests
     End Sub
 
     <Fact>
-    Public Sub C3_SansArgumentDemandeSurLaConsole()
+    Public Sub SansArgumentDemandeSurLaConsole()
         Dim sortie = NouveauDossier()
         Dim ancien = Console.In
         Console.SetIn(New StringReader(Path.GetFullPath("data/schema.xml") & vbLf & sortie & vbLf & vbLf))

@@ -1,8 +1,8 @@
-''' <summary>E1: the editor's start, and the script and symbol reading it rests on.</summary>
+''' <summary>The editor's start, and the script and symbol reading it rests on.</summary>
 Public Class DemarrageTests
 
     <Fact>
-    Public Sub E1_DemarrageAvecFichier()
+    Public Sub DemarrageAvecFichier()
         Dim f = Principale()
         FixeChamp(f.GetType(), f, "fichierxml", Path.GetFullPath("data/schema.xml"))
         AppelleSur(f, "InitialiseApplication")

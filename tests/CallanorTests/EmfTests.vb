@@ -1,8 +1,8 @@
-''' <summary>S7: "Copier le schema (EMF)" puts an enhanced metafile of the schema on the clipboard.</summary>
+''' <summary>"Copier le schema (EMF)" puts an enhanced metafile of the schema on the clipboard.</summary>
 Public Class EmfTests
 
     <Fact>
-    Public Sub S7_CopierLeSchemaEnMetafichier()
+    Public Sub CopierLeSchemaEnMetafichier()
         Dim f = Ouvert()
         Dim donnees As Object = Nothing
         SurUI(Sub()

@@ -1,4 +1,4 @@
-''' <summary>E2-E7: the File, Tools and "?" menus and the file toolbar, through MainForm's handlers.</summary>
+''' <summary>The File, Tools and "?" menus and the file toolbar, through MainForm's handlers.</summary>
 Public Class FichierTests
 
     Private Shared Function Ouvre(f As Form, fichier As String) As List(Of String)
@@ -7,7 +7,7 @@ Public Class FichierTests
     End Function
 
     <Fact>
-    Public Sub E2_NouveauFichier()
+    Public Sub NouveauFichier()
         Dim f = Principale()
         Ouvre(f, Path.GetFullPath("data/schema.xml"))
         SurUI(Sub() Clic(f, "ToolStripButton2"))
@@ -17,7 +17,7 @@ Public Class FichierTests
     End Sub
 
     <Fact>
-    Public Sub E3_OuvrirEtAnnuler()
+    Public Sub OuvrirEtAnnuler()
         Dim f = Principale()
         Ouvre(f, Path.GetFullPath("data/schema.xml"))
         Assert.Equal(3, Champ(f, "nbsolides"))
@@ -55,7 +55,7 @@ Public Class FichierTests
     End Function
 
     <Fact>
-    Public Sub E4_EnregistrerSousPuisEnregistrerEtRelire()
+    Public Sub EnregistrerSousPuisEnregistrerEtRelire()
         Dim f = Principale()
         Ouvert()
         ' A title with "&" and "<" is saved and read back unchanged.
@@ -76,7 +76,7 @@ Public Class FichierTests
     End Sub
 
     <Fact>
-    Public Sub E5_ProprietesDuDocument()
+    Public Sub ProprietesDuDocument()
         Dim f = Principale()
         Ouvert()
         Dim image = Temporaire(".png")
@@ -115,7 +115,7 @@ Public Class FichierTests
     End Sub
 
     <Fact>
-    Public Sub E6_OptionsCompatibiliteDecadeWorks()
+    Public Sub OptionsCompatibiliteDecadeWorks()
         Dim f = Principale()
         Ouvre(f, Path.GetFullPath("data/schema.xml"))
         Dim liste As CheckedListBox = Nothing
@@ -140,7 +140,7 @@ Public Class FichierTests
     End Sub
 
     <Fact>
-    Public Sub E7_AProposAideEtQuitter()
+    Public Sub AProposAideEtQuitter()
         Dim f = Principale()
         Assert.Single(Repond(DialogResult.OK, Sub() Clic(f, "AProposToolStripMenuItem")))
         Dim trace = Temporaire(".txt"), viewer = Temporaire(".sh")

@@ -1,4 +1,4 @@
-''' <summary>G1-G6: the graph tab, through its mouse events, context menu and toolbar.</summary>
+''' <summary>The graph tab, through its mouse events, context menu and toolbar.</summary>
 Public Class GrapheTests
 
     Private Shared Function Ouvre() As Form
@@ -24,7 +24,7 @@ Public Class GrapheTests
     End Function
 
     <Fact>
-    Public Sub G1_ArcsParallelesEtImageDeFond()
+    Public Sub ArcsParallelesEtImageDeFond()
         Dim f = Ouvre()
         ' R1 (Piston-Bati) and H1 (Bati-Piston) join the same pair: separate arcs.
         Dim l = Champ(f, "Liaisons")
@@ -70,7 +70,7 @@ Public Class GrapheTests
     End Sub
 
     <Fact>
-    Public Sub G2_CreerUnSolideOkPuisAnnuler()
+    Public Sub CreerUnSolideOkPuisAnnuler()
         Dim f = Ouvre()
         Repond(DialogResult.Cancel, Sub() Clic(f, "ToolStripButton4"))
         Assert.Equal(3, Champ(f, "nbsolides"))
@@ -103,7 +103,7 @@ Public Class GrapheTests
     End Sub
 
     <Fact>
-    Public Sub G3_CreerDesLiaisons()
+    Public Sub CreerDesLiaisons()
         Dim f = Ouvre()
         SurUI(Sub() Clic(f, "ToolStripButton6"))
         Dim bati = Centre(f, "Bati"), bras = Centre(f, "Bras")
@@ -152,7 +152,7 @@ Public Class GrapheTests
     End Sub
 
     <Fact>
-    Public Sub G3_LiaisonDeTypeInconnu()
+    Public Sub LiaisonDeTypeInconnu()
         Dim f = Ouvre()
         ' A joint of unknown type opens as "<Inconnue>" and stays 99.
         Dim x As Object = Champ(f, "Liaisons")(0)
@@ -164,7 +164,7 @@ Public Class GrapheTests
     End Sub
 
     <Fact>
-    Public Sub G4_SupprimerUnSolide()
+    Public Sub SupprimerUnSolide()
         Dim f = Ouvre()
         SurUI(Sub() Clic(f, "SupprimerUnSolideToolStripMenuItem"))
         Dim bras = Centre(f, "Bras")
@@ -181,7 +181,7 @@ Public Class GrapheTests
     End Sub
 
     <Fact>
-    Public Sub G5_SupprimerUneLiaison()
+    Public Sub SupprimerUneLiaison()
         Dim f = Ouvre()
         SurUI(Sub() Clic(f, "ToolStripButton7"))
         Dim m = MilieuArc(f, 0)
@@ -194,7 +194,7 @@ Public Class GrapheTests
     End Sub
 
     <Fact>
-    Public Sub G6_DeplacerUnSolideEtQuitterLaPage()
+    Public Sub DeplacerUnSolideEtQuitterLaPage()
         Dim f = Ouvre()
         Dim bati = Centre(f, "Bati")
         Souris(f, "MouseDown", bati.X, bati.Y)

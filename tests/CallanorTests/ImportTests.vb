@@ -1,4 +1,4 @@
-''' <summary>I1: "Récupérer la maquette ouverte", through the SolidWorks stand-in.</summary>
+''' <summary>"Récupérer la maquette ouverte", through the SolidWorks stand-in.</summary>
 Public Class ImportTests
 
     ''' <summary>Uses the menu while the described assembly is open (Nothing: none is).</summary>
@@ -12,7 +12,7 @@ Public Class ImportTests
     End Function
 
     <Fact>
-    Public Sub I1_ImporteLAssemblageOuvertPuisAucun()
+    Public Sub ImporteLAssemblageOuvertPuisAucun()
         Dim f = Principale()
         ' After a larger assembly, one with no mate leaves none of its solids.
         Importe(f, "data/assemblage_regles.txt")

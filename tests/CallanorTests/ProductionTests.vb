@@ -1,8 +1,8 @@
-''' <summary>P1-P2: the Production tab, through MainForm's handlers and the modellers' helpers.</summary>
+''' <summary>The Production tab, through MainForm's handlers and the modellers' helpers.</summary>
 Public Class ProductionTests
 
     <Fact>
-    Public Sub P2_CreerLaMaquetteAvecLesAssistants()
+    Public Sub CreerLaMaquetteAvecLesAssistants()
         Dim f = Ouvert()
         Dim sortie = Temporaire("")
         Directory.CreateDirectory(sortie)
@@ -40,7 +40,7 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
-    Public Sub P1_EchelleEtListeDesSets()
+    Public Sub EchelleEtListeDesSets()
         Dim f = Principale()
         SurUI(Sub()
                   Champ(f, "TextBox4").Text = "abc"

@@ -1,4 +1,4 @@
-''' <summary>S1-S6: the 2D schema tab, through its menus, tools and mouse events.</summary>
+''' <summary>The 2D schema tab, through its menus, tools and mouse events.</summary>
 Public Class SchemaTests
 
     Private Shared Function Ouvre() As Form
@@ -9,6 +9,7 @@ Public Class SchemaTests
                   FixeChamp(f.GetType(), f, "OxSchema", -50.0F)
                   FixeChamp(f.GetType(), f, "OySchema", -100.0F)
                   FixeChamp(f.GetType(), f, "PlanSchema", 0)
+                  FixeChamp(f.GetType(), f, "SchemaMode", 0)
                   AppelleSur(f, "rafraichissement")
               End Sub)
         Return f
@@ -33,7 +34,7 @@ Public Class SchemaTests
     End Function
 
     <Fact>
-    Public Sub S1_PlanZoomTranslationEtCentrage()
+    Public Sub PlanZoomTranslationEtCentrage()
         Dim f = Ouvre()
         SurUI(Sub() Clic(f, "PlanYZToolStripMenuItem"))
         Assert.Equal(1, Champ(f, "PlanSchema"))
@@ -108,7 +109,7 @@ Public Class SchemaTests
     End Sub
 
     <Fact>
-    Public Sub S2_PoserUneLiaison()
+    Public Sub PoserUneLiaison()
         Dim f = Ouvre()
         SurUI(Sub() Clic(f, "PictureBox2"))
         Assert.Equal(102, Champ(f, "SchemaMode"))
@@ -128,9 +129,9 @@ Public Class SchemaTests
     End Sub
 
     <Fact>
-    Public Sub S3_S4_S5_TournerEffacerDeplacer()
+    Public Sub TournerEffacerDeplacer()
         Dim f = Ouvre()
-        ' S5: a press on G1 in the idle mode moves it with the mouse, and the traced point tied to it.
+        ' A press on G1 in the idle mode moves it with the mouse, and the traced point tied to it.
         Dim g1 = Ecran(f, Champ(f, "Liaisons")(1).o)
         Souris(f, "MouseDown", g1)
         Assert.Equal(2, Champ(f, "SchemaMode"))
@@ -140,7 +141,7 @@ Public Class SchemaTests
         Assert.Equal(0, Champ(f, "SchemaMode"))
         Assert.Equal(cible, Ecran(f, Champ(f, "Liaisons")(1).o))
         Assert.Equal(140.0, Champ(f, "Solides")(1).PointsSolide(1).point.x)
-        ' S3: "Change axe", then a click on G1 turns its axes.
+        ' "Change axe", then a click on G1 turns its axes.
         SurUI(Sub() Clic(f, "ToolStripMenuItem4"))
         Souris(f, "MouseClick", cible)
         Assert.Equal(1.0, Champ(f, "Liaisons")(1).v1.y)
@@ -156,7 +157,7 @@ Public Class SchemaTests
         SurUI(Sub() Clic(f, "ToolStripMenuItem3"))
         SurUI(Sub() Clic(f, "ToolStripMenuItem3"))
         Assert.Equal(0, Champ(f, "SchemaMode"))
-        ' S4: "Effacer", then a click on G1.
+        ' "Effacer", then a click on G1.
         SurUI(Sub() Clic(f, "ToolStripMenuItem3"))
         Souris(f, "MouseClick", Ecran(f, Champ(f, "Liaisons")(1).o))
         Assert.Equal(3, Champ(f, "nbliaisons"))
@@ -164,7 +165,7 @@ Public Class SchemaTests
     End Sub
 
     <Fact>
-    Public Sub S6_TracerEtFusionner()
+    Public Sub TracerEtFusionner()
         Dim f = Ouvre()
         SurUI(Sub() Clic(f, "Button2"))
         Assert.Equal(4, Champ(f, "SchemaMode"))
