@@ -136,12 +136,12 @@ Partial Public Class MainForm
         OxSchema = EchSchema2D * (schema2DXmax + schema2DXmin) / 2 - TabPageSchema2D.Size.Width / 2
         OySchema = EchSchema2D * (schema2DYmax + schema2DYmin) / 2 - TabPageSchema2D.Size.Height / 2
 
-        ' Every recompute shows Form2 and rewrites the factors and origin into it.
-        Form2.Show()
-        Form2.TextBox1.Clear()
-        Form2.TextBox1.AppendText("echx=" + EchX.ToString() + ",echy=" + EchY.ToString() + vbCrLf)
-        Form2.TextBox1.AppendText("echschema2D=" & EchSchema2D & vbCrLf)
-        Form2.TextBox1.AppendText("OxSchema=" + OxSchema.ToString() + ",OySchema=" + OySchema.ToString() + vbCrLf)
+        ' Every recompute shows FenetreEchelle and rewrites the factors and origin into it.
+        FenetreEchelle.Show()
+        FenetreEchelle.TextBox1.Clear()
+        FenetreEchelle.TextBox1.AppendText("echx=" + EchX.ToString() + ",echy=" + EchY.ToString() + vbCrLf)
+        FenetreEchelle.TextBox1.AppendText("echschema2D=" & EchSchema2D & vbCrLf)
+        FenetreEchelle.TextBox1.AppendText("OxSchema=" + OxSchema.ToString() + ",OySchema=" + OySchema.ToString() + vbCrLf)
 
     End Sub
 

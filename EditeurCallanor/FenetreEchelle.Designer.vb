@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Form2
+Partial Class FenetreEchelle
     Inherits System.Windows.Forms.Form
 
     'Form remplace la méthode Dispose pour nettoyer la liste des composants.
@@ -33,13 +33,13 @@ Partial Class Form2
         Me.TextBox1.Size = New System.Drawing.Size(268, 242)
         Me.TextBox1.TabIndex = 0
         '
-        'Form2
+        'FenetreEchelle
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(292, 266)
         Me.Controls.Add(Me.TextBox1)
-        Me.Name = "Form2"
+        Me.Name = "FenetreEchelle"
         Me.Text = "Form2"
         Me.ResumeLayout(False)
         Me.PerformLayout()

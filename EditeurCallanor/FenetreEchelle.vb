@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Holds only the designer layout: one multiline text box.
 ''' </summary>
-Public Class Form2
+Public Class FenetreEchelle
 
 End Class
