@@ -283,12 +283,11 @@ Module Module1
     Private Function ConvertHex2Int(ByVal h As String) As Integer
         Dim hex = "0123456789ABCDEF"
         h = h.ToUpper()
-        Dim a, b, c As Integer
+        Dim a, b As Integer
         a = hex.IndexOf(h.Chars(0))
         b = hex.IndexOf(h.Chars(1))
         ' Two hex digits, e.g. "1F" → 1*16 + 15 = 31. A character outside 0-9/A-F counts as -1.
-        c = a * 16 + b
-        ConvertHex2Int = c
+        ConvertHex2Int = a * 16 + b
     End Function
 
     'Conversion d'une chaine en double
