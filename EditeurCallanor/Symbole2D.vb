@@ -322,7 +322,6 @@ Public Class Symbole2D
             Dim xmin, ymin, i, xmax, ymax, j, np As Integer
             Dim pinceau As Pen
             Dim radius As Single
-            Dim points() As Point
             Dim x1, y1, x2, y2, s1, s2 As Integer
 
             If layer > UBound(Couches, 1) Then Exit Sub
@@ -391,34 +390,45 @@ Public Class Symbole2D
                         End If
                         formgraphics.DrawRectangle(pinceau, x1, y1, Math.Abs(x2 - x1), Math.Abs(y2 - y1))
 
-                    Case symbole2d.shapetypes.quadrilatere, symbole2d.shapetypes.triangle
-                        ReDim points(If(Couches(layer, j).type = symbole2d.shapetypes.triangle, 2, 3))
-                        For i = 0 To UBound(points)
-                            points(i).X = Points2DFinal(Couches(layer, j).offset(i)).x
-                            points(i).Y = Points2DFinal(Couches(layer, j).offset(i)).y
-                        Next
-                        formgraphics.DrawPolygon(pinceau, points)
-
-                    Case symbole2d.shapetypes.ellipse
-                        ' The centre, then the ends of two half-axes: 32 points of
-                        ' centre + (end 1 - centre) cos t + (end 2 - centre) sin t.
-                        x1 = Points2DFinal(Couches(layer, j).offset(0)).x
-                        y1 = Points2DFinal(Couches(layer, j).offset(0)).y
-                        x2 = Points2DFinal(Couches(layer, j).offset(1)).x - x1
-                        y2 = Points2DFinal(Couches(layer, j).offset(1)).y - y1
-                        s1 = Points2DFinal(Couches(layer, j).offset(2)).x - x1
-                        s2 = Points2DFinal(Couches(layer, j).offset(2)).y - y1
-                        ReDim points(31)
-                        For i = 0 To 31
-                            points(i).X = x1 + x2 * Math.Cos(i * Math.PI / 16) + s1 * Math.Sin(i * Math.PI / 16)
-                            points(i).Y = y1 + y2 * Math.Cos(i * Math.PI / 16) + s2 * Math.Sin(i * Math.PI / 16)
-                        Next
-                        formgraphics.DrawPolygon(pinceau, points)
+                    Case symbole2d.shapetypes.quadrilatere, symbole2d.shapetypes.triangle, symbole2d.shapetypes.ellipse
+                        formgraphics.DrawPolygon(pinceau, Polygone(layer, j))
 
                 End Select
 
             Next
         End Sub
+
+        ''' <summary>
+        ''' The corners of a triangle or a quadrilateral of the layer. An ellipse (its centre, then
+        ''' the ends of two half-axes) gives 32 points of
+        ''' centre + (end 1 - centre) cos t + (end 2 - centre) sin t.
+        ''' </summary>
+        Function Polygone(ByVal layer As Integer, ByVal j As Integer) As Point()
+            Dim points() As Point
+            Dim i, x1, y1, x2, y2, s1, s2 As Integer
+
+            If Couches(layer, j).type <> symbole2d.shapetypes.ellipse Then
+                ReDim points(np(Couches(layer, j).type) - 1)
+                For i = 0 To UBound(points)
+                    points(i).X = Points2DFinal(Couches(layer, j).offset(i)).x
+                    points(i).Y = Points2DFinal(Couches(layer, j).offset(i)).y
+                Next
+                Return points
+            End If
+
+            x1 = Points2DFinal(Couches(layer, j).offset(0)).x
+            y1 = Points2DFinal(Couches(layer, j).offset(0)).y
+            x2 = Points2DFinal(Couches(layer, j).offset(1)).x - x1
+            y2 = Points2DFinal(Couches(layer, j).offset(1)).y - y1
+            s1 = Points2DFinal(Couches(layer, j).offset(2)).x - x1
+            s2 = Points2DFinal(Couches(layer, j).offset(2)).y - y1
+            ReDim points(31)
+            For i = 0 To 31
+                points(i).X = x1 + x2 * Math.Cos(i * Math.PI / 16) + s1 * Math.Sin(i * Math.PI / 16)
+                points(i).Y = y1 + y2 * Math.Cos(i * Math.PI / 16) + s2 * Math.Sin(i * Math.PI / 16)
+            Next
+            Return points
+        End Function
 
         Public Sub Display(ByVal formgraphics As Graphics, ByVal x As Integer, ByVal y As Integer, ByVal greyed As Boolean)
             Dim i As Integer

@@ -36,19 +36,12 @@ Public Class emf
                         Case Symbole2D.shapetypes.ligne
                             Dim q = s.Points2DFinal(s.Couches(c, k).offset(1))
                             trait(CInt(p.x), CInt(p.y), CInt(q.x), CInt(q.y))
-                        Case Symbole2D.shapetypes.quadrilatere, Symbole2D.shapetypes.triangle
-                            Dim n As Integer = If(s.Couches(c, k).type = Symbole2D.shapetypes.triangle, 3, 4)
-                            For m = 0 To n - 1
-                                Dim a = s.Points2DFinal(s.Couches(c, k).offset(m)), q = s.Points2DFinal(s.Couches(c, k).offset((m + 1) Mod n))
-                                trait(CInt(a.x), CInt(a.y), CInt(q.x), CInt(q.y))
-                            Next
-                        Case Symbole2D.shapetypes.ellipse
-                            ' As DisplayLayer draws it: 32 lines around the centre, half-axes to offsets 1 and 2.
-                            Dim u = s.Points2DFinal(s.Couches(c, k).offset(1)), v = s.Points2DFinal(s.Couches(c, k).offset(2))
-                            Dim pt = Function(t As Double) New Point(CInt(p.x + (u.x - p.x) * Math.Cos(t * Math.PI / 16) + (v.x - p.x) * Math.Sin(t * Math.PI / 16)),
-                                                                     CInt(p.y + (u.y - p.y) * Math.Cos(t * Math.PI / 16) + (v.y - p.y) * Math.Sin(t * Math.PI / 16)))
-                            For m = 0 To 31
-                                trait(pt(m).X, pt(m).Y, pt(m + 1).X, pt(m + 1).Y)
+                        Case Symbole2D.shapetypes.quadrilatere, Symbole2D.shapetypes.triangle, Symbole2D.shapetypes.ellipse
+                            ' The polygon DisplayLayer draws, side by side.
+                            Dim sommets = s.Polygone(c, k)
+                            For m = 0 To UBound(sommets)
+                                Dim q = sommets((m + 1) Mod sommets.Length)
+                                trait(sommets(m).X, sommets(m).Y, q.X, q.Y)
                             Next
                         Case Symbole2D.shapetypes.point
                             ' EMR_SETPIXELV (15): the point and a black COLORREF.
