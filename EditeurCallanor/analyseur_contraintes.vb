@@ -128,21 +128,9 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                         listecaractsolides(j).g = 140
                         listecaractsolides(j).b = 140
                     Else
-                        Try
-                            listecaractsolides(j).r = swRefComponent.GetParent.MaterialPropertyValues(0) * 255
-                        Catch ex As Exception
-                            listecaractsolides(j).r = 140
-                        End Try
-                        Try
-                            listecaractsolides(j).g = swRefComponent.GetParent.MaterialPropertyValues(1) * 255
-                        Catch ex As Exception
-                            listecaractsolides(j).g = 140
-                        End Try
-                        Try
-                            listecaractsolides(j).b = swRefComponent.GetParent.MaterialPropertyValues(2) * 255
-                        Catch ex As Exception
-                            listecaractsolides(j).b = 140
-                        End Try
+                        listecaractsolides(j).r = CanalParent(swRefComponent, 0)
+                        listecaractsolides(j).g = CanalParent(swRefComponent, 1)
+                        listecaractsolides(j).b = CanalParent(swRefComponent, 2)
                     End If
                 Else
                     listecaractsolides(j).r = couleur(0) * 255
@@ -470,6 +458,18 @@ ByVal swMateEnt As SldWorks.MateEntity2)
 
     End Sub
 
+
+    ''' <summary>
+    ''' Channel canal (0 red, 1 green, 2 blue) of the colour of the component's parent, 0 to 255;
+    ''' 140 when the parent has no colour.
+    ''' </summary>
+    Private Function CanalParent(ByVal composant As SldWorks.Component2, ByVal canal As Integer) As UShort
+        Try
+            Return composant.GetParent.MaterialPropertyValues(canal) * 255
+        Catch ex As Exception
+            Return 140
+        End Try
+    End Function
 
     Public Sub ProcessMate( _
     ByVal swApp As SldWorks.SldWorks, _
@@ -845,22 +845,9 @@ ByVal swMateEnt As SldWorks.MateEntity2)
                             listecaractsolides(j).g = 140
                             listecaractsolides(j).b = 140
                         Else
-                            ' As in ProcessMateEntity, a parent with no colour gives 140.
-                            Try
-                                listecaractsolides(j).r = swComponent.GetParent.MaterialPropertyValues(0) * 255
-                            Catch ex As Exception
-                                listecaractsolides(j).r = 140
-                            End Try
-                            Try
-                                listecaractsolides(j).g = swComponent.GetParent.MaterialPropertyValues(1) * 255
-                            Catch ex As Exception
-                                listecaractsolides(j).g = 140
-                            End Try
-                            Try
-                                listecaractsolides(j).b = swComponent.GetParent.MaterialPropertyValues(2) * 255
-                            Catch ex As Exception
-                                listecaractsolides(j).b = 140
-                            End Try
+                            listecaractsolides(j).r = CanalParent(swComponent, 0)
+                            listecaractsolides(j).g = CanalParent(swComponent, 1)
+                            listecaractsolides(j).b = CanalParent(swComponent, 2)
                         End If
                     Else
                         listecaractsolides(j).r = couleur(0) * 255
