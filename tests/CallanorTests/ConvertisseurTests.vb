@@ -28,13 +28,7 @@ Public Class ConvertisseurTests
         Dim ligne = GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)(arguments))
         Try
-            FixeChamp(Module1, Nothing, "fichierxml", "")
-            FixeChamp(Module1, Nothing, "repdst", "")
-            FixeChamp(Module1, Nothing, "nomdst", "")
-            FixeChamp(Module1, Nothing, "repsrc", "")
-            FixeChamp(Module1, Nothing, "Echelle", 0.0)
-            FixeChamp(Module1, Nothing, "ListePointsLies", Nothing)
-            Return Repond(DialogResult.Yes, Sub() Appelle(Module1, Nothing, "Main"))
+            Return Convertit("", "", 0.0)
         Finally
             ligne.SetValue(application, New Collections.ObjectModel.ReadOnlyCollection(Of String)({}))
         End Try
